@@ -1,0 +1,4 @@
+Partial Public Class USBcamForm
+    Inherits System.Windows.Forms.Form
+
+End Class

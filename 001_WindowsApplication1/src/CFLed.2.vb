@@ -138,4 +138,83 @@ Partial Public Class CFLed
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Starts the USB link once, shows the camera window, puts the saved settings into the controls
+    ''' that show them, and hands the licence dongle's state to the camera window.
+    ''' </summary>
+    Private Sub CFled_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        PICUSBobj.InitPICUSB = True
+        IO.Directory.CreateDirectory(DataDir)
+        Camviewer.ValidDongle = secDong.okDongle
+        Camviewer.Show()
+
+        Select Case My.Settings.FilmType
+            Case "R8"
+                ObR8_MouseDown(ObR8, Nothing)
+                ObR8.ShowSelectedState = True
+            Case "9.5"
+                Ob95_MouseDown(Ob95, Nothing)
+                Ob95.ShowSelectedState = True
+            Case "16"
+                Ob16_MouseDown(Ob16, Nothing)
+                Ob16.ShowSelectedState = True
+            Case Else
+                ObS8_Mousedown(ObS8, Nothing)
+                ObS8.ShowSelectedState = True
+        End Select
+        RcFocusAid.LabelText = My.Settings.FocusLevel.ToString()
+        RcFocusAid.PointerAngle = CInt(360 * My.Settings.FocusLevel / 64)
+        UpdateIntFPS()
+        UpdateFrameShiftControl()
+        obStabVertical.ShowSelectedState = My.Settings.VerticalStab
+        obStabHorizontal.ShowSelectedState = My.Settings.HorizontalStab
+        panVectParade.Visible = My.Settings.DoScopes
+        CbFileSuffix.SelectedIndex = My.Settings.FileType
+        hsParadeGamma.Value = 105 - My.Settings.ParadeGamma
+        OsBlackLevelStretch.SwitchOn = My.Settings.BLgamStrch
+        OsLog.SwitchOn = My.Settings.H_Log
+        Panel6.Visible = My.Settings.CMvisible
+        WheelDirection = My.Settings.ReverseMouseWheel
+        TranspMenu.MyOptions.OptionSwitch1.SwitchOn = (WheelDirection = 1)
+
+        For c As Integer = RED_CHAN To BLU_CHAN
+            RGBCActExposure(c) = NOM_EXP_COUNT
+            RGBStep(c) = (MaxExpCount - MIN_EXP_COUNT) \ StepMax
+        Next
+        SendLEDcounts()
+        StepGammas(0, True, True, True)
+        NoIdleTimer.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' Stops a running capture and the transport, stops the timers, saves the settings, ends the
+    ''' dongle poll and closes the camera window and the USB link.
+    ''' </summary>
+    Private Sub CFled_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ClosingDown = True
+        If CapturingState <> CAPTURE_OFF Then StartStopCapture()
+        CFLedobj.Stop_Click()
+        CFLedobj.FormUpdateTimer.Enabled = False
+        For Each t As Timer In {NoIdleTimer, tiWake, RecTim, EndSaveTimer, RenameTimer, Tim300ms, TmrUnload, DelayTimer}
+            t.Enabled = False
+        Next
+        My.Settings.Save()
+        secDong.BackgroundWorker1.CancelAsync()
+        Camviewer.CamAcquire = False
+        Camviewer.Dispose()
+        PICUSBobj.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Brings back inside the client area any panel that the resize left outside it.
+    ''' </summary>
+    Private Sub CFled_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
+        For Each p As Control In Controls
+            If TypeOf p Is Panel Then
+                p.Left = Math.Max(0, Math.Min(p.Left, ClientSize.Width - p.Width))
+                p.Top = Math.Max(0, Math.Min(p.Top, ClientSize.Height - p.Height))
+            End If
+        Next
+    End Sub
+
 End Class

@@ -235,7 +235,7 @@ Partial Public Class CFLed
         My.Forms.About.ShowDialog()
     End Sub
 
-    Private Sub Camviewer_Cam_UpdateParade(w As Integer, h As Integer, data As Byte())
+    Private Sub Camviewer_Cam_UpdateParade(w As Integer, h As Integer, data As Byte()) Handles Camviewer.Cam_UpdateParade
         If RgbParadeClass1.InvokeRequired Then
             ' BeginInvoke queues the update on the UI thread without blocking the camera thread.
             ' The method then runs again there and takes the Else branch.
@@ -248,7 +248,7 @@ Partial Public Class CFLed
         End If
     End Sub
 
-    Private Sub Camviewer_Cam_UpdateVectorscope()
+    Private Sub Camviewer_Cam_UpdateVectorscope() Handles Camviewer.Cam_UpdateVectorscope
         If VectorScopeClass1.InvokeRequired Then
             ' Same marshalling as the parade: the vectorscope is only invalidated on its own UI
             ' thread.
@@ -258,7 +258,7 @@ Partial Public Class CFLed
         End If
     End Sub
 
-    Private Sub Camviewer_Cam_UpdateSDmonitor(w As Integer, h As Integer)
+    Private Sub Camviewer_Cam_UpdateSDmonitor(w As Integer, h As Integer) Handles Camviewer.Cam_UpdateSDmonitor
     End Sub
 
     Private Sub hsParadeGamma_Scroll(sender As Object, e As ScrollEventArgs) Handles hsParadeGamma.Scroll
@@ -315,19 +315,16 @@ Partial Public Class CFLed
         End If
     End Sub
 
-    Private Sub cbAllowDelaySave_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub cbAllowDelaySave_CheckedChanged(sender As Object, e As EventArgs) Handles cbAllowDelaySave.CheckedChanged
         My.Settings.RestoreDelay = cbAllowDelaySave.Checked
     End Sub
 
-    Private Sub RcFocusAid_MouseClick(sender As Object, e As MouseEventArgs)
-    End Sub
-
-    Private Sub ButHistoMenu_Click(sender As Object, e As EventArgs)
+    Private Sub ButHistoMenu_Click(sender As Object, e As EventArgs) Handles ButHistoMenu.Click
         My.Settings.DoScopes = Not My.Settings.DoScopes
         panVectParade.Visible = My.Settings.DoScopes
     End Sub
 
-    Private Sub cbALAverage_MouseClick(sender As Object, e As MouseEventArgs)
+    Private Sub cbALAverage_MouseClick(sender As Object, e As MouseEventArgs) Handles cbALAverage.MouseClick
         My.Settings.ALaverage = cbALAverage.Checked
     End Sub
 
@@ -346,7 +343,7 @@ Partial Public Class CFLed
         End If
     End Sub
 
-    Private Sub rcSprocketFrameShift_MouseWheel(sender As Object, e As MouseEventArgs)
+    Private Sub rcSprocketFrameShift_MouseWheel(sender As Object, e As MouseEventArgs) Handles rcSprocketFrameShift.MouseWheel
         If rcSprocketFrameShift.MouseActive Then
             ' Positive product raises the shift. Values wrap within 0 to 99, e.g. 99 + 1 gives 0
             ' and 0 - 1 gives 99.
@@ -394,17 +391,262 @@ Partial Public Class CFLed
     Private Sub RcRecordMode_FontChanged(sender As Object, e As EventArgs) Handles RcRecordMode.FontChanged
     End Sub
 
-    Private Sub cbCuda_Click(sender As Object, e As EventArgs)
+    Private Sub cbCuda_Click(sender As Object, e As EventArgs) Handles cbCuda.Click
         My.Settings.CUDAenable = cbCuda.Checked
         Camviewer.Cuda = cbCuda.Checked
     End Sub
 
-    Private Sub tiWake_Tick(sender As Object, e As EventArgs)
+    Private Sub tiWake_Tick(sender As Object, e As EventArgs) Handles tiWake.Tick
         My.Settings.KeepAwake = Not My.Settings.KeepAwake
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged
         Camviewer.ShowDigSprkt = CheckBox1.Checked
+    End Sub
+
+    ''' <summary>
+    ''' The title labels sit at the top left of their panels, so the press point kept in
+    ''' m_Cursor_Offset is also the offset from the panel's corner. The panel is kept inside the form.
+    ''' </summary>
+    Private Sub MovePanel(p As Panel)
+        Dim c As Point = PointToClient(Cursor.Position)
+        p.Left = Math.Max(0, Math.Min(c.X - m_Cursor_Offset.X, ClientSize.Width - p.Width))
+        p.Top = Math.Max(0, Math.Min(c.Y - m_Cursor_Offset.Y, ClientSize.Height - p.Height))
+        p.BringToFront()
+    End Sub
+
+    ''' <summary>
+    ''' Each knob turns once over GAMMA_MIN to GAMMA_MAX and shows the gamma, 100 as 1.00. The new
+    ''' gamma is sent to the camera at once.
+    ''' </summary>
+    Public Sub UpdateRGamControl()
+        ShowGamma(RcGammaRed, CurRGamma)
+        AdjustRGBGamma()
+    End Sub
+
+    Public Sub UpdateGGamControl()
+        ShowGamma(RcGammaGreen, CurGGamma)
+        AdjustRGBGamma()
+    End Sub
+
+    Public Sub UpdateBGamControl()
+        ShowGamma(RcGammaBlue, CurBGamma)
+        AdjustRGBGamma()
+    End Sub
+
+    ''' <summary>
+    ''' The master knob moves all three channels, so it shows their mean.
+    ''' </summary>
+    Private Sub ShowGamma(knob As RotaryControl2, gamma As Integer)
+        knob.LabelText = (gamma / 100).ToString("0.00")
+        knob.PointerAngle = 360 * (gamma - GAMMA_MIN) / (GAMMA_MAX - GAMMA_MIN)
+        knob.Invalidate()
+        If knob IsNot RcGammaMaster Then ShowGamma(RcGammaMaster, (CurRGamma + CurGGamma + CurBGamma) \ 3)
+    End Sub
+
+    ''' <summary>
+    ''' Builds NewLUT, one 4096-entry table per channel (red, green, blue), from each channel gamma
+    ''' times the master gamma and CamGamFactor: out = LUTmax * in ^ (1 / gamma). With the
+    ''' black-level stretch on, the lowest 1/32 of the input range is cut off and the rest stretched
+    ''' over the full range first. The tables go to the camera and their curves to picLUTgraph.
+    ''' </summary>
+    Public Sub AdjustRGBGamma()
+        Dim gam() As Integer = {CurRGamma, CurGGamma, CurBGamma}
+        Dim bl As Single = If(My.Settings.BLgamStrch, LUTmax / 32.0F, 0)
+        LUTGraphGraphics.Clear(Color.Black)
+        For c As Integer = 0 To 2
+            Dim g As Double = gam(c) / 100 * CurGamma / 100 * CamGamFactor
+            Dim pen As New Pen({Color.Red, Color.Lime, Color.Blue}(c))
+            Dim last As Point
+            For i As Integer = 0 To LUTmax
+                NewLUT(c * bitValues + i) = CSng(LUTmax * Math.Max(0, (i - bl) / (LUTmax - bl)) ^ (1 / g))
+                Dim pt As New Point(i \ 16, 255 - CInt(NewLUT(c * bitValues + i)) \ 16)
+                If i > 0 Then LUTGraphGraphics.DrawLine(pen, last, pt)
+                last = pt
+            Next
+            pen.Dispose()
+        Next
+        Camviewer.SetLUT = 3
+        Camviewer.SetLUTmode = True
+        picLUTgraph.Image = LUTGraphBuffer
+        picLUTgraph.Invalidate()
+    End Sub
+
+    Private Const GAMMA_STEP As Integer = 5
+
+    Private Sub DoRGBGammaUp()
+        StepGammas(GAMMA_STEP, True, True, True)
+    End Sub
+
+    Private Sub DoRGBGammaDown()
+        StepGammas(-GAMMA_STEP, True, True, True)
+    End Sub
+
+    ''' <summary>
+    ''' Steps the chosen channel gammas within GAMMA_MIN to GAMMA_MAX, redraws their knobs and
+    ''' sends the new tables.
+    ''' </summary>
+    Private Sub StepGammas(dg As Integer, r As Boolean, g As Boolean, b As Boolean)
+        If r Then CurRGamma = Math.Max(GAMMA_MIN, Math.Min(GAMMA_MAX, CurRGamma + dg)) : ShowGamma(RcGammaRed, CurRGamma)
+        If g Then CurGGamma = Math.Max(GAMMA_MIN, Math.Min(GAMMA_MAX, CurGGamma + dg)) : ShowGamma(RcGammaGreen, CurGGamma)
+        If b Then CurBGamma = Math.Max(GAMMA_MIN, Math.Min(GAMMA_MAX, CurBGamma + dg)) : ShowGamma(RcGammaBlue, CurBGamma)
+        AdjustRGBGamma()
+    End Sub
+
+    ''' <summary>
+    ''' 1 FPS points at 0 degrees and 25 FPS at a full turn. For example, 16 FPS gives 360*15/24
+    ''' = 225 degrees.
+    ''' </summary>
+    Private Sub UpdateFPScontrol()
+        RcFPS.LabelText = CFLedobj.RequestedFPS.ToString & " FPS"
+        RcFPS.PointerAngle = 360 * (CFLedobj.RequestedFPS - 1) / 24
+        RcFPS.Invalidate()
+    End Sub
+
+    ''' <summary>
+    ''' The wind speed is a reel drive value; the knob turns once from REEL_MIN_ON to the drive's
+    ''' 1023.
+    ''' </summary>
+    Private Sub UpdateFastWindControl(speed As Integer)
+        RcFPS.LabelText = speed.ToString
+        RcFPS.PointerAngle = 360 * (speed - REEL_MIN_ON) / (1023 - REEL_MIN_ON)
+        RcFPS.Invalidate()
+    End Sub
+
+    Private SpeedMsgTime As Date
+
+    ''' <summary>
+    ''' False while capturing or while the film moves. A gauge click calls it from MouseDown and
+    ''' again from MouseClick, so the notice is shown at most once within a second.
+    ''' </summary>
+    Private Function CheckIfSpeedChangeAllowed() As Boolean
+        If CapturingState = CAPTURE_OFF And Not (ObFwdPlay.ShowSelectedState Or ObRevPlay.ShowSelectedState Or ObFfwd.ShowSelectedState Or ObFrwd.ShowSelectedState) Then Return True
+        If (Now - SpeedMsgTime).TotalSeconds > 1 Then
+            MsgBox("Stop the film and the capture before changing the speed", MsgBoxStyle.OkOnly, "Speed change")
+            SpeedMsgTime = Now
+        End If
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' The capture file is directory + name + index + suffix. ".avi" records at the FPS stamp's play
+    ''' rate, the still-image types without it. Stopping keeps the file name for EndSaveTimer.
+    ''' </summary>
+    Private Sub StartStopCapture()
+        If CapturingState = CAPTURE_OFF Then
+            savefilename = TbDirectory.Text & TbFilename.Text & LaFileIndex.Text & CbFileSuffix.Text
+            If CbFileSuffix.Text = ".avi" Then
+                Camviewer.PlayRate = Val(CbFPSstamp.Text)
+                Camviewer.StartCapture(savefilename, CAPTURE_FPS)
+            Else
+                Camviewer.StartCapture(savefilename, CAPTURE_noFPS)
+            End If
+            CapturingState = CAPTURING
+            FramesRecorded = 0
+            RecFrmStmpsIndex = 0
+            RecordStartTime = Now
+            ObRecord.LabelText = "STOP CAPTURE"
+            RecTim.Enabled = True
+        Else
+            Camviewer.StopCapture = True
+            RecordStopTime = Now
+            LastSavedFile = savefilename
+            CapturingState = CAPTURE_OFF
+            RecTim.Enabled = False
+            ObRecord.BorderColour = Color.Gray
+            ObRecord.ShowSelectedState = False
+            ObRecord.LabelText = "START CAPTURE"
+            ObRecord.Invalidate()
+            EndSaveTimer.Enabled = True
+        End If
+    End Sub
+
+    Private Sub Camviewer_Cam_FrameRecorded(frame As Integer) Handles Camviewer.Cam_FrameRecorded
+        FramesRecorded += 1
+        TSSLaFramesRecorded.Text = FramesRecorded.ToString
+        UpdateLength()
+    End Sub
+
+    ''' <summary>
+    ''' Film length of the frames recorded, FramesRecorded / FPF feet, in the unit the status label
+    ''' names.
+    ''' </summary>
+    Private Sub UpdateLength()
+        If InvokeRequired Then
+            BeginInvoke(New UpdateLengthdelegate(AddressOf UpdateLength))
+        ElseIf TSSLaFeetMeters.Text = "Meters=" Then
+            TSSLaFeetMeter.Text = (FramesRecorded / FPF * FPM).ToString("0.00")
+        Else
+            TSSLaFeetMeter.Text = (FramesRecorded / FPF).ToString("0.00")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The statistics ROI is the middle half of the image in each direction.
+    ''' </summary>
+    Public Sub AutoSetROI() Handles Camviewer.Cam_DoAutoROI
+        If InvokeRequired Then
+            BeginInvoke(New AutoSetROIdelegate(AddressOf AutoSetROI))
+            Exit Sub
+        End If
+        ROIwinX1 = Camviewer.SizeX \ 4
+        ROIwinY1 = Camviewer.SizeY \ 4
+        ROIwinX2 = Camviewer.SizeX * 3 \ 4
+        ROIwinY2 = Camviewer.SizeY * 3 \ 4
+        SendROI()
+    End Sub
+
+    ''' <summary>
+    ''' On a Bayer camera the ROI corners go to even pixels, so it starts and ends on whole 2x2
+    ''' colour cells.
+    ''' </summary>
+    Public Sub BayerAlignROI()
+        If Not BayerCamera Then Exit Sub
+        ROIwinX1 = ROIwinX1 And Not 1
+        ROIwinY1 = ROIwinY1 And Not 1
+        ROIwinX2 = ROIwinX2 And Not 1
+        ROIwinY2 = ROIwinY2 And Not 1
+        SendROI()
+    End Sub
+
+    Private Sub SendROI()
+        Camviewer.RoiX1 = ROIwinX1
+        Camviewer.RoiY1 = ROIwinY1
+        Camviewer.RoiX2 = ROIwinX2
+        Camviewer.RoiY2 = ROIwinY2
+        Camviewer.SetROI = True
+    End Sub
+
+    ''' <summary>
+    ''' PIC_USB.TrigDelay sends 8 timer counts per microsecond (UserOptions lists the delay in
+    ''' microseconds) and the exposure counts run on the same timer, so 43 us is 344 counts.
+    ''' </summary>
+    Public Sub Set43us()
+        For c As Integer = RED_CHAN To BLU_CHAN
+            RGBCActExposure(c) = 43 * 8
+        Next
+        PICUSBobj.CamCount = 43 * 8
+        SendLEDcounts()
+    End Sub
+
+    ''' <summary>
+    ''' Sends the three LED exposure counts to the board and shows them on the knobs, each turning
+    ''' once over MIN_EXP_COUNT to MaxExpCount. The master knob shows their mean.
+    ''' </summary>
+    Private Sub SendLEDcounts()
+        PICUSBobj.RedCount = RGBCActExposure(RED_CHAN)
+        PICUSBobj.GreenCount = RGBCActExposure(GRN_CHAN)
+        PICUSBobj.BlueCount = RGBCActExposure(BLU_CHAN)
+        ShowLEDcount(RcRedLED, RGBCActExposure(RED_CHAN))
+        ShowLEDcount(RcGreenLED, RGBCActExposure(GRN_CHAN))
+        ShowLEDcount(RcBlueLED, RGBCActExposure(BLU_CHAN))
+        ShowLEDcount(RcMasterLED, (RGBCActExposure(RED_CHAN) + RGBCActExposure(GRN_CHAN) + RGBCActExposure(BLU_CHAN)) \ 3)
+    End Sub
+
+    Private Sub ShowLEDcount(knob As RotaryControl2, count As Integer)
+        knob.LabelText = count.ToString
+        knob.PointerAngle = 360 * (count - MIN_EXP_COUNT) / (MaxExpCount - MIN_EXP_COUNT)
+        knob.Invalidate()
     End Sub
 
 End Class

@@ -180,6 +180,8 @@ Partial Public Class CFLed
 
     ' -- Perfomance monitoring
 
+    Private Const ES_DISPLAY_REQUIRED As Integer = &H2
+
     ''' <summary>
     ''' Win32 call that tells Windows the system or display is in use, so it does not sleep or blank
     ''' the screen. The state belongs to the calling thread. With ES_CONTINUOUS (&amp;H80000000,

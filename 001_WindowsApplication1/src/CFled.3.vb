@@ -124,7 +124,7 @@ Partial Public Class CFLed
         CmControl1.BluPhse = 0
     End Sub
 
-    Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click
         ' Camviewer is taken off TopMost so the modal dialog cannot sit hidden behind it. The
         ' saved state is put back afterwards.
         Dim savetm As Boolean = Camviewer.TopMost
@@ -163,8 +163,10 @@ Partial Public Class CFLed
     End Sub
 
     Private Sub Tim300ms_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Tim300ms.Tick
-        ' Disables itself on the first tick, so each enable gives one tick.
+        ' Disables itself on the first tick, so each enable gives one tick. The FPS knob restarts it
+        ' on every wind-speed step, so the wind counts as adjusted until 300 ms after the last one.
         Tim300ms.Enabled = False
+        CFLedobj.FastSliderMoving = False
     End Sub
 
     Private Sub Framedrop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Framedrop.Click
@@ -177,7 +179,7 @@ Partial Public Class CFLed
         FrameCounter = 0
     End Sub
 
-    Private Sub TsButSetLEDPWM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TsButSetLEDPWM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
         ' All three gammas go back to 100 and their controls are redrawn before the LED window
         ' opens. Show does not wait for that window to close.
         CurRGamma = 100
@@ -396,7 +398,7 @@ Partial Public Class CFLed
         ObRecord.Invalidate()
     End Sub
 
-    Private Sub Camviewer_Cam_KeyPress(ByVal k As Char)
+    Private Sub Camviewer_Cam_KeyPress(ByVal k As Char) Handles Camviewer.Cam_KeyPress
         DoKeyPress(k)
     End Sub
 
@@ -488,11 +490,7 @@ Partial Public Class CFLed
 
     Private Sub ObStop_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ObStop.MouseClick
         CFLedobj.Stop_Click()
-        RcFPS.LabelText = CFLedobj.RequestedFPS.ToString & " FPS"
-        ' 1 FPS points at 0 degrees and 25 FPS at a full turn. For example, 16 FPS gives 360*15/24
-        ' = 225 degrees.
-        RcFPS.PointerAngle = 360 * (CFLedobj.RequestedFPS - 1) / 24
-        RcFPS.Invalidate()
+        UpdateFPScontrol()
         Exit Sub
     End Sub
 
@@ -787,7 +785,7 @@ Partial Public Class CFLed
         LaSliceLevel.Text = HsSliceLevel.Value.ToString
     End Sub
 
-    Private Sub OsAllowR2R_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OsAllowR2R_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles OsAllowR2R.MouseClick
         CFLedobj.AllowR2R = OsAllowR2R.SwitchOn
     End Sub
 
@@ -818,5 +816,173 @@ Partial Public Class CFLed
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Camviewer.Affinity = 4
+    End Sub
+
+    ''' <summary>
+    ''' A click switches an LED knob between idle (gray) and adjusting (orange), as RcTension's does.
+    ''' </summary>
+    Private Sub RcLED_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RcRedLED.MouseClick, RcGreenLED.MouseClick, RcBlueLED.MouseClick, RcMasterLED.MouseClick
+        Dim knob As RotaryControl2 = sender
+        If Not knob.ChanEnabled Then Exit Sub
+        If knob.KnobColour = Color.Gray Then
+            knob.KnobColour = Color.DarkOrange
+        Else
+            knob.KnobColour = Color.Gray
+        End If
+        knob.Invalidate()
+    End Sub
+
+    ''' <summary>
+    ''' While adjusting, each wheel step moves that channel's exposure count, or all three for the
+    ''' master, by RGBStep within MIN_EXP_COUNT to MaxExpCount.
+    ''' </summary>
+    Private Sub RcLED_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RcRedLED.MouseWheel, RcGreenLED.MouseWheel, RcBlueLED.MouseWheel, RcMasterLED.MouseWheel
+        Dim knob As RotaryControl2 = sender
+        If Not (knob.MouseActive And knob.ChanEnabled And knob.KnobColour = Color.DarkOrange) Then Exit Sub
+        Dim dir As Integer = If(e.Delta * WheelDirection < 0, 1, -1)
+        Dim chanKnobs() As RotaryControl2 = {RcRedLED, RcGreenLED, RcBlueLED}
+        For c As Integer = RED_CHAN To BLU_CHAN
+            If knob Is RcMasterLED Or knob Is chanKnobs(c) Then
+                RGBCActExposure(c) = Math.Max(MIN_EXP_COUNT, Math.Min(MaxExpCount, RGBCActExposure(c) + dir * RGBStep(c)))
+            End If
+        Next
+        SendLEDcounts()
+    End Sub
+
+    Private Sub RcGamma_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RcGammaRed.MouseWheel, RcGammaGreen.MouseWheel, RcGammaBlue.MouseWheel, RcGammaMaster.MouseWheel
+        If Not sender.MouseActive Then Exit Sub
+        StepGammas(If(e.Delta * WheelDirection < 0, GAMMA_STEP, -GAMMA_STEP), sender Is RcGammaRed Or sender Is RcGammaMaster, sender Is RcGammaGreen Or sender Is RcGammaMaster, sender Is RcGammaBlue Or sender Is RcGammaMaster)
+    End Sub
+
+    ''' <summary>
+    ''' A click puts that gamma, or all three for the master, back to 100.
+    ''' </summary>
+    Private Sub RcGamma_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RcGammaRed.MouseClick, RcGammaGreen.MouseClick, RcGammaBlue.MouseClick, RcGammaMaster.MouseClick
+        If sender Is RcGammaRed Or sender Is RcGammaMaster Then CurRGamma = 100
+        If sender Is RcGammaGreen Or sender Is RcGammaMaster Then CurGGamma = 100
+        If sender Is RcGammaBlue Or sender Is RcGammaMaster Then CurBGamma = 100
+        StepGammas(0, True, True, True)
+    End Sub
+
+    ''' <summary>
+    ''' In play (gray) the wheel sets the requested speed, 1 to 25 FPS, when a change is allowed. In
+    ''' a wind (orange) it sets the wind speed in steps of 10.
+    ''' </summary>
+    Private Sub RcFPS_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RcFPS.MouseWheel
+        If Not RcFPS.MouseActive Then Exit Sub
+        Dim dir As Integer = If(e.Delta * WheelDirection < 0, 1, -1)
+        If RcFPS.KnobColour = Color.DarkOrange Then
+            CFLedobj.WindSpeed = Math.Max(REEL_MIN_ON, Math.Min(1023, CFLedobj.WindSpeed + 10 * dir))
+            CFLedobj.FastSliderMoving = True
+            Tim300ms.Enabled = False
+            Tim300ms.Enabled = True
+            UpdateFastWindControl(CFLedobj.WindSpeed)
+        ElseIf CheckIfSpeedChangeAllowed() Then
+            CFLedobj.RequestedFPS = Math.Max(1, Math.Min(25, CFLedobj.RequestedFPS + dir))
+            UpdateFPScontrol()
+        End If
+    End Sub
+
+    Private Sub Label2_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseDown
+        If e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
+        GamPanelMousedown = True
+        Panel2.Cursor = Cursors.SizeAll
+        m_Cursor_Offset = New Point(e.X, e.Y)
+    End Sub
+
+    Private Sub Label2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
+        If Not GamPanelMousedown Then Exit Sub
+        MovePanel(Panel2)
+    End Sub
+
+    Private Sub Label2_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseUp
+        Panel2.Cursor = Cursors.Default
+        GamPanelMousedown = False
+    End Sub
+
+    Private Sub Label35_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label35.MouseDown
+        If e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
+        HistoPanelMouseDown = True
+        PaHisto.Cursor = Cursors.SizeAll
+        m_Cursor_Offset = New Point(e.X, e.Y)
+    End Sub
+
+    Private Sub Label35_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label35.MouseMove
+        If Not HistoPanelMouseDown Then Exit Sub
+        MovePanel(PaHisto)
+    End Sub
+
+    Private Sub Label35_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label35.MouseUp
+        PaHisto.Cursor = Cursors.Default
+        HistoPanelMouseDown = False
+    End Sub
+
+    Private Sub Label46_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label46.MouseDown
+        If e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
+        SaveMouseDown = True
+        PaSaveOptions.Cursor = Cursors.SizeAll
+        m_Cursor_Offset = New Point(e.X, e.Y)
+    End Sub
+
+    Private Sub Label46_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label46.MouseMove
+        If Not SaveMouseDown Then Exit Sub
+        MovePanel(PaSaveOptions)
+    End Sub
+
+    Private Sub Label46_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label46.MouseUp
+        PaSaveOptions.Cursor = Cursors.Default
+        SaveMouseDown = False
+    End Sub
+
+    Private Sub Label8_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label8.MouseDown
+        If e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
+        TransportPanelMouseDown = True
+        PaTransport.Cursor = Cursors.SizeAll
+        m_Cursor_Offset = New Point(e.X, e.Y)
+    End Sub
+
+    Private Sub Label8_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label8.MouseMove
+        If Not TransportPanelMouseDown Then Exit Sub
+        MovePanel(PaTransport)
+    End Sub
+
+    Private Sub Label8_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label8.MouseUp
+        PaTransport.Cursor = Cursors.Default
+        TransportPanelMouseDown = False
+    End Sub
+
+    ''' <summary>
+    ''' Ends a capture's save once the camera has let go of the file: counts it, moves on to the next
+    ''' file index and shows the frames and length recorded, then starts RenameTimer.
+    ''' </summary>
+    Private Sub EndSaveTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EndSaveTimer.Tick
+        If File.Exists(LastSavedFile) Then
+            Try
+                File.Open(LastSavedFile, FileMode.Open, FileAccess.Read, FileShare.None).Dispose()
+            Catch ex As IOException
+                Exit Sub
+            End Try
+        End If
+        EndSaveTimer.Enabled = False
+        filenum += 1
+        LaFileIndex.Text = (Val(LaFileIndex.Text) + 1).ToString
+        TSSLaFramesRecorded.Text = FramesRecorded.ToString
+        UpdateLength()
+        RenameTimer.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' Adds the recording's start time to the finished file's name, so that a file index that is
+    ''' reset (LaFileIndex double-click) and used again cannot overwrite it.
+    ''' </summary>
+    Private Sub RenameTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RenameTimer.Tick
+        RenameTimer.Enabled = False
+        If Not File.Exists(LastSavedFile) Then Exit Sub
+        Dim stamped As String = Path.Combine(Path.GetDirectoryName(LastSavedFile), Path.GetFileNameWithoutExtension(LastSavedFile) & RecordStartTime.ToString("_yyyyMMdd_HHmmss") & Path.GetExtension(LastSavedFile))
+        Try
+            File.Move(LastSavedFile, stamped)
+            LastSavedFile = stamped
+        Catch ex As IOException
+        End Try
     End Sub
 End Class

@@ -61,6 +61,7 @@ Public Class DongleManager
                 Exit Do
             Else
                 Dim wasFound As Boolean = m_volFound
+                Dim wasOk As Boolean = m_okDongle
                 Call findDongle()
                 If m_volFound = True Then
                     GetSerialNumber(Dongle.driveLetter)
@@ -87,6 +88,7 @@ Public Class DongleManager
                     m_okDongle = False
                     m_volFound = False
                 End If
+                If m_okDongle <> wasOk Then worker.ReportProgress(0)
                 Threading.Thread.Sleep(900)
             End If
         Loop
@@ -190,6 +192,14 @@ Public Class DongleManager
         Public driveLetter As String
         Public drivePublicKey As String
     End Structure
+
+    ''' <summary>
+    ''' Runs on the thread that started the poll whenever okDongle changes, and hands the new state
+    ''' to the camera window.
+    ''' </summary>
+    Private Sub BackgroundWorker1_ProgressChanged(sender As Object, e As ProgressChangedEventArgs) Handles BackgroundWorker1.ProgressChanged
+        CFLed.Camviewer.ValidDongle = m_okDongle
+    End Sub
 
     Private Sub DongleManager_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
         Me.BackgroundWorker1.CancelAsync()

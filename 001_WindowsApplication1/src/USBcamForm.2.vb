@@ -1,4 +1,100 @@
+Imports System.Runtime.InteropServices
+
+Public Delegate Sub Cam_FrameReadyEventHandler()
+Public Delegate Sub Cam_FrameAcquiredEventHandler()
+Public Delegate Sub Cam_FrameAcquiredXEventHandler()
+Public Delegate Sub Cam_RawFrameAcquiredEventHandler()
+Public Delegate Sub Cam_FrameRecordedEventHandler(ByVal frame As Integer)
+Public Delegate Sub Cam_FrameDroppedEventHandler()
+Public Delegate Sub Cam_MouseDownEventEventHandler(ByVal x As Integer, ByVal y As Integer)
+Public Delegate Sub Cam_MouseMoveEventEventHandler(ByVal x As Integer, ByVal y As Integer)
+Public Delegate Sub Cam_MouseUpEventEventHandler()
+Public Delegate Sub Cam_ShowROIEventHandler(ByVal show As Boolean)
+Public Delegate Sub Cam_ShowZoomEventHandler()
+Public Delegate Sub Cam_KeyPressEventHandler(ByVal k As Char)
+Public Delegate Sub Cam_UpdateROIrequestEventHandler(ByVal cropXsize As Integer)
+Public Delegate Sub Cam_DoAutoROIEventHandler()
+Public Delegate Sub Cam_UpdateParadeEventHandler(ByVal w As Integer, ByVal h As Integer, ByVal data As Byte())
+Public Delegate Sub Cam_UpdateHistoEventHandler()
+Public Delegate Sub Cam_UpdateVectorscopeEventHandler()
+Public Delegate Sub Cam_UpdateSDmonitorEventHandler(ByVal w As Integer, ByVal h As Integer)
+Public Delegate Sub Cam_SetConditionalPreviewFlashEventHandler()
+
+''' <summary>
+''' One entry of the capture timing log, written in place in CapLogArray for each raw frame.
+''' </summary>
+Public Structure CaptureLog
+    Public RAWtime As Long          'ms since the first captured frame
+    Public camTimestamp As Long     'camera timestamp in ms
+    Public camFrameID As Single
+    Public SyncByte As Integer
+End Structure
+
+''' <summary>
+''' Times of one frame at each camera event (raw, acquired, ready, recorded).
+''' </summary>
+Public Structure FullCaptureLog
+    Public RAWtime As Long
+    Public FAXtime As Long
+    Public RDYtime As Long
+    Public RECtime As Long
+End Structure
+
 Partial Public Class USBcamForm
     Inherits System.Windows.Forms.Form
+
+    Private ScrambleRnd As New Random()
+
+    ''' <summary>
+    ''' Licence gate, run on every frame while no valid dongle is present: the notice shows and every
+    ''' other row of the processed frame is overwritten with one row of noise before it is drawn or recorded.
+    ''' </summary>
+    Private Sub Scramble()
+        If Not laScramble.Visible Then
+            If laScramble.InvokeRequired Then
+                laScramble.BeginInvoke(New MethodInvoker(Sub() laScramble.Visible = True))
+            Else
+                laScramble.Visible = True
+            End If
+        End If
+        Try
+            Dim w As Integer = AxActiveUSB1.SizeX * AxActiveUSB1.GetBytesPerPixel
+            Dim row(w - 1) As Byte
+            ScrambleRnd.NextBytes(row)
+            For y As Integer = 0 To AxActiveUSB1.SizeY - 1 Step 2
+                Marshal.Copy(row, 0, New IntPtr(CLng(AxActiveUSB1.GetImagePointer(0, y))), w)
+            Next
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Writes the timing log of the capture (CapLogArray up to CapLogPointer) as a .csv beside the
+    ''' capture file when the save options ask for log files, and ends logging.
+    ''' </summary>
+    Private Sub WriteRecLog()
+        RecordLogging = False
+        If Not My.Settings.LogFiles Or CapLogPointer < 0 Then Exit Sub
+        Try
+            Using tf As IO.StreamWriter = IO.File.CreateText(IO.Path.ChangeExtension(m_CaptureFileName, ".csv"))
+                tf.WriteLine("start ms," & elapsedMs.ToString)
+                tf.WriteLine("RAWtime,camTimestamp,camFrameID,SyncByte")
+                For i As Integer = 0 To CapLogPointer - 1
+                    With CapLogArray(i)
+                        tf.WriteLine(.RAWtime & "," & .camTimestamp & "," & .camFrameID & "," & .SyncByte)
+                    End With
+                Next
+            End Using
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub USBcamForm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        InitCamForm()
+        Magnification = My.Settings.ADCmag
+        ResizeWindow(My.Settings.ADCmag)
+        laScramble.Visible = Not m_ValidDongle
+        CamAcquire = True
+    End Sub
 
 End Class

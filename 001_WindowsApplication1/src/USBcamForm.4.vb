@@ -9,7 +9,6 @@ Partial Public Class USBcamForm
 #Region "Hardware Declarations"
 
 
-    Private m_chanStats()() As Single
 
     Public ReadOnly Property GetBayerLayout As Integer
         Get

@@ -204,7 +204,7 @@ Partial Public Class USBcamForm
     ''' into UserSet0 and restarts acquisition. The save must come after every setting or UserSet0
     ''' misses them.
     ''' </summary>
-    Public Sub SetCameraFENRELIODefaults()
+    Public Sub SetCameraC2DDefaults()
         ' Below is one way the frame grabber to states that are compatible to EvriDor (FENRELIO)
         ' Althouh, one could just save this  without rerunning it, one has to close an open camera in order to store this state
         ' to Non-VoIatileUser set Set_0 as shown
@@ -313,7 +313,7 @@ Partial Public Class USBcamForm
 
     ''' <summary>
     ''' Fills the camera and format lists, stops acquisition, loads UserSet1 (not the UserSet0
-    ''' written by SetCameraFENRELIODefaults), updates the title and applies the stored
+    ''' written by SetCameraC2DDefaults), updates the title and applies the stored
     ''' magnification.
     ''' </summary>
     Public Sub InitCamForm()
@@ -329,7 +329,7 @@ Partial Public Class USBcamForm
             ' value. An empty list leaves it False.
             BayerCamera = False
             For i As Integer = 0 To ModeList.Length - 1
-                If Left(ModeList(i), 5) = "Bayer" Then
+                If Strings.Left(ModeList(i), 5) = "Bayer" Then
                     BayerCamera = True
                 End If
             Next

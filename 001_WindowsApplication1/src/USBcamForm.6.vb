@@ -493,7 +493,7 @@ Partial Public Class USBcamForm
                 Dim buf(length - 1) As Byte
 
                 Dim x, y As Integer
-                Dim pImage As Integer
+                Dim pImage As Long
                 Dim destOffset As Int32
                 Dim pt As Long
                 Dim pu As Long
@@ -507,7 +507,7 @@ Partial Public Class USBcamForm
 
                     For rowCount As Integer = 0 To py - 1
                         pt = AxActiveUSB1.GetImagePointer(x, y + rowCount)
-                        pu = pt And 4294967295
+                        pu = pt
                         pImage = pu
                         System.Runtime.InteropServices.Marshal.Copy(pImage, buf, destOffset, ts)
                         destOffset += ts
@@ -541,19 +541,19 @@ Partial Public Class USBcamForm
                     For r = 0 To py \ 3 - 1
                         ' y is never set in this branch, so the top band starts at row 0.
                         pt = AxActiveUSB1.GetImagePointer(0, y + r)
-                        pu = pt And 4294967295
+                        pu = pt
                         pImage = pu
                         System.Runtime.InteropServices.Marshal.Copy(pImage, buf, destOffset, colstride)
                         destOffset += colstride
 
                         pt = AxActiveUSB1.GetImagePointer(col1, y + r)
-                        pu = pt And 4294967295
+                        pu = pt
                         pImage = pu
                         System.Runtime.InteropServices.Marshal.Copy(pImage, buf, destOffset, colstride)
                         destOffset += colstride
 
                         pt = AxActiveUSB1.GetImagePointer(col2, y + r)
-                        pu = pt And 4294967295
+                        pu = pt
                         pImage = pu
                         System.Runtime.InteropServices.Marshal.Copy(pImage, buf, destOffset, colstride)
                         destOffset += colstride
@@ -562,19 +562,19 @@ Partial Public Class USBcamForm
                     'get middle region
                     For r = 0 To py \ 3 - 1
                         pt = AxActiveUSB1.GetImagePointer(0, row1 + r)
-                        pu = pt And 4294967295
+                        pu = pt
                         pImage = pu
                         System.Runtime.InteropServices.Marshal.Copy(pImage, buf, destOffset, colstride)
                         destOffset += colstride
 
                         pt = AxActiveUSB1.GetImagePointer(col1, row1 + r)
-                        pu = pt And 4294967295
+                        pu = pt
                         pImage = pu
                         System.Runtime.InteropServices.Marshal.Copy(pImage, buf, destOffset, colstride)
                         destOffset += colstride
 
                         pt = AxActiveUSB1.GetImagePointer(col2, row1 + r)
-                        pu = pt And 4294967295
+                        pu = pt
                         pImage = pu
                         System.Runtime.InteropServices.Marshal.Copy(pImage, buf, destOffset, colstride)
                         destOffset += colstride
@@ -583,19 +583,19 @@ Partial Public Class USBcamForm
                     'get bottom region
                     For r = 0 To py \ 3 - 1
                         pt = AxActiveUSB1.GetImagePointer(0, row2 + r)
-                        pu = pt And 4294967295
+                        pu = pt
                         pImage = pu
                         System.Runtime.InteropServices.Marshal.Copy(pImage, buf, destOffset, colstride)
                         destOffset += colstride
 
                         pt = AxActiveUSB1.GetImagePointer(col1, row2 + r)
-                        pu = pt And 4294967295
+                        pu = pt
                         pImage = pu
                         System.Runtime.InteropServices.Marshal.Copy(pImage, buf, destOffset, colstride)
                         destOffset += colstride
 
                         pt = AxActiveUSB1.GetImagePointer(col2, row2 + r)
-                        pu = pt And 4294967295
+                        pu = pt
                         pImage = pu
                         System.Runtime.InteropServices.Marshal.Copy(pImage, buf, destOffset, colstride)
                         destOffset += colstride

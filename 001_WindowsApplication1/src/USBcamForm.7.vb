@@ -165,7 +165,7 @@ Partial Public Class USBcamForm
             CapSearchAreaRowBytesInt = rowBytesInt * 2
 
             Dim p As Long
-            p = CInt(CLng(AxActiveUSB1.GetRawData(True)) And &HFFFFFFFFL)
+            p = CLng(AxActiveUSB1.GetRawData(True))
 
             Dim searchAddress As Long
             ' Start byte is base + row * stride + column * bytes per pixel. For example, row

@@ -25,6 +25,7 @@ Partial Public Class USBcamForm
         End Get
         Set(ByVal value As Boolean)
             m_ValidDongle = value
+            laScramble.Visible = Not value
         End Set
     End Property
 

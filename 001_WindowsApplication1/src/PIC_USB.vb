@@ -969,7 +969,7 @@ Partial Public Class PIC_USB
 
                                 If (SetupDiGetDeviceInterfaceDetail(DeviceInfoSet, DeviceInterfaceData, pInterfaceDetailData, RequiredSize, IntPtr.Zero, IntPtr.Zero)) Then
                                     ' The path starts right after the 4-byte cbSize field.
-                                    Dim pdevicePathName = New IntPtr(pInterfaceDetailData.ToInt32 + 4)
+                                    Dim pdevicePathName = New IntPtr(pInterfaceDetailData.ToInt64 + 4)
                                     DevicePath = CType(Marshal.PtrToStringUni(pdevicePathName), String)
 
                                     SetupDiDestroyDeviceInfoList(DeviceInfoSet) 'Clean up the old structure.

@@ -1,9 +1,9 @@
 Partial Class CFLed
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents RcGammaBlue As Windows2.RotaryControl2
-    Friend WithEvents RcGammaGreen As Windows2.RotaryControl2
-    Friend WithEvents RcGammaRed As Windows2.RotaryControl2
+    Friend WithEvents RcGammaBlue As WindowsApplication1.RotaryControl2
+    Friend WithEvents RcGammaGreen As WindowsApplication1.RotaryControl2
+    Friend WithEvents RcGammaRed As WindowsApplication1.RotaryControl2
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label29 As System.Windows.Forms.Label
     Friend WithEvents OsAutoExposure As WindowsApplication1.OptionSwitch

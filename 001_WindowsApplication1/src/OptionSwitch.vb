@@ -1,0 +1,87 @@
+Imports System.Drawing
+Imports System.Windows.Forms
+Imports System.Drawing.Drawing2D
+
+''' <summary>
+''' A small slide switch. A user's click flips SwitchOn before Click and MouseClick are raised, so
+''' their handlers read the new state; setting SwitchOn from code only repaints.
+''' </summary>
+Public Class OptionSwitch
+    Inherits Control
+    Implements System.ComponentModel.ISupportInitialize
+
+    Private m_SwitchOn As Boolean = False
+
+    Public Property OnColour() As Color = Color.LightGray
+    Public Property OnRingColour() As Color = Color.DarkOrange
+
+    Public Property SwitchOn() As Boolean
+        Get
+            Return m_SwitchOn
+        End Get
+        Set(ByVal value As Boolean)
+            m_SwitchOn = value
+            Invalidate()
+        End Set
+    End Property
+
+    Public Sub New()
+        SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
+        Size = New Size(26, 16)
+    End Sub
+
+    Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+    End Sub
+
+    Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+    End Sub
+
+    Protected Overrides Sub OnClick(ByVal e As EventArgs)
+        ' Click comes before MouseClick, so both see the new state.
+        SwitchOn = Not m_SwitchOn
+        MyBase.OnClick(e)
+    End Sub
+
+    ' The second click of a quick pair comes as a double click; it counts as a click.
+    Protected Overrides Sub OnDoubleClick(ByVal e As EventArgs)
+        OnClick(e)
+        MyBase.OnDoubleClick(e)
+    End Sub
+
+    Protected Overrides Sub OnMouseDoubleClick(ByVal e As MouseEventArgs)
+        OnMouseClick(e)
+        MyBase.OnMouseDoubleClick(e)
+    End Sub
+
+    Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+        MyBase.OnPaint(e)
+        If Width < 4 Or Height < 4 Then Exit Sub
+
+        Dim g As Graphics = e.Graphics
+        g.SmoothingMode = SmoothingMode.HighQuality
+        Dim track As New Rectangle(1, 1, Width - 3, Height - 3)
+        Dim d As Integer = track.Height
+
+        Dim path As New GraphicsPath()
+        path.AddArc(track.X, track.Y, d, d, 90, 180)
+        path.AddArc(track.Right - d, track.Y, d, d, 270, 180)
+        path.CloseFigure()
+
+        Dim trackBrush As New SolidBrush(If(m_SwitchOn, OnColour, Color.FromArgb(40, 40, 40)))
+        Dim ringPen As New Pen(If(m_SwitchOn, OnRingColour, Color.Gray), 2)
+        Dim knobBrush As New SolidBrush(If(Enabled, Color.WhiteSmoke, Color.DarkGray))
+        g.FillPath(trackBrush, path)
+        g.DrawPath(ringPen, path)
+
+        ' The knob sits at the left when off and at the right when on.
+        Dim knob As New Rectangle(If(m_SwitchOn, track.Right - d, track.X), track.Y, d, d)
+        knob.Inflate(-2, -2)
+        g.FillEllipse(knobBrush, knob)
+        g.DrawEllipse(Pens.DimGray, knob)
+
+        path.Dispose()
+        trackBrush.Dispose()
+        ringPen.Dispose()
+        knobBrush.Dispose()
+    End Sub
+End Class

@@ -1689,13 +1689,13 @@ Partial Class CFLed
         '
         Me.hsVectorScale.LargeChange = 1
         Me.hsVectorScale.Location = New System.Drawing.Point(346, 232)
-        Me.hsVectorScale.Maximum = 10
-        Me.hsVectorScale.Minimum = 1
+        Me.hsVectorScale.Maximum = 50
+        Me.hsVectorScale.Minimum = 10
         Me.hsVectorScale.Name = "hsVectorScale"
         Me.hsVectorScale.Size = New System.Drawing.Size(156, 17)
         Me.hsVectorScale.SmallChange = 1
         Me.hsVectorScale.TabIndex = 7
-        Me.hsVectorScale.Value = 1
+        Me.hsVectorScale.Value = 10
         '
         'Panel3
         '

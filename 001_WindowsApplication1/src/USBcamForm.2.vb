@@ -89,6 +89,50 @@ Partial Public Class USBcamForm
         End Try
     End Sub
 
+    ''' <summary>
+    ''' While the scopes are shown and the last scope data has been taken, builds it from every
+    ''' decimate-th pixel of the processed frame: the parade as HistoArray(level * w + column), the
+    ''' columns being the red, green and blue thirds, and DecimatedUV as (U, V) pairs of -128 to 127.
+    ''' </summary>
+    Private Sub AxActiveUSB1_FrameReady(sender As Object, e As EventArgs) Handles AxActiveUSB1.FrameReady
+        If My.Settings.DoScopes And Not scopesBusy Then
+            scopesBusy = True
+            Try
+                Dim bpp As Integer = AxActiveUSB1.GetBytesPerPixel
+                Dim chans As Integer = If(bpp Mod 3 = 0, 3, 1)
+                Dim wide As Boolean = bpp \ chans = 2
+                Dim shift As Integer = If(wide, AxActiveUSB1.GetBitsPerChannel - 8, 0)
+                Dim cols As Integer = AxActiveUSB1.SizeX \ decimate
+                Dim rows As Integer = AxActiveUSB1.SizeY \ decimate
+                Dim w As Integer = cols * 3
+                Dim parade(w * 256 - 1) As Byte
+                Dim uv(cols * rows * 2 - 1) As Integer
+                Dim line(AxActiveUSB1.SizeX * bpp - 1) As Byte
+                Dim bgr(2) As Integer
+                For r As Integer = 0 To rows - 1
+                    Marshal.Copy(New IntPtr(CLng(AxActiveUSB1.GetImagePointer(0, r * decimate))), line, 0, line.Length)
+                    For c As Integer = 0 To cols - 1
+                        For k As Integer = 0 To 2
+                            Dim p As Integer = c * decimate * bpp + (k Mod chans) * (bpp \ chans)
+                            bgr(k) = Math.Min(255, If(wide, BitConverter.ToUInt16(line, p) >> shift, line(p)))
+                            Dim cell As Integer = bgr(k) * w + (2 - k) * cols + c
+                            parade(cell) = Math.Min(255, parade(cell) + 64)
+                        Next
+                        Dim y As Double = 0.299 * bgr(2) + 0.587 * bgr(1) + 0.114 * bgr(0)
+                        uv(2 * (r * cols + c)) = Math.Max(-128, Math.Min(127, CInt(0.564 * (bgr(0) - y))))
+                        uv(2 * (r * cols + c) + 1) = Math.Max(-128, Math.Min(127, CInt(0.713 * (bgr(2) - y))))
+                    Next
+                Next
+                DecimatedUV = uv
+                RaiseEvent Cam_UpdateParade(w, 256, parade)
+                RaiseEvent Cam_UpdateVectorscope()
+            Catch ex As Exception
+            End Try
+            scopesBusy = False
+        End If
+        RaiseEvent Cam_FrameReady()
+    End Sub
+
     Private Sub USBcamForm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         InitCamForm()
         Magnification = My.Settings.ADCmag

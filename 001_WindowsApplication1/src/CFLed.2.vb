@@ -195,7 +195,7 @@ Partial Public Class CFLed
         If CapturingState <> CAPTURE_OFF Then StartStopCapture()
         CFLedobj.Stop_Click()
         CFLedobj.FormUpdateTimer.Enabled = False
-        For Each t As Timer In {NoIdleTimer, tiWake, RecTim, EndSaveTimer, RenameTimer, Tim300ms, TmrUnload, DelayTimer}
+        For Each t As System.Windows.Forms.Timer In {NoIdleTimer, tiWake, RecTim, EndSaveTimer, RenameTimer, Tim300ms, TmrUnload, DelayTimer}
             t.Enabled = False
         Next
         My.Settings.Save()

@@ -1,0 +1,31 @@
+Public Class AutoWLadjust
+
+    Private Sub AutoWLadjust_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        Me.TopMost = True
+        NudRed.Value = My.Settings.RWLtarget
+        NudGreen.Value = My.Settings.GWLtarget
+        NudBlue.Value = My.Settings.BWLtarget
+        NudLuma.Value = My.Settings.LWLTarget
+    End Sub
+
+    Private Sub BuOK_Click(sender As Object, e As EventArgs) Handles BuOK.Click
+        My.Settings.RWLtarget = NudRed.Value
+        My.Settings.GWLtarget = NudGreen.Value
+        My.Settings.BWLtarget = NudBlue.Value
+        My.Settings.LWLTarget = NudLuma.Value
+        ' The module copies were read from the settings only at start-up; updating them makes the
+        ' new targets take effect at once.
+        RTargetWL = My.Settings.RWLtarget
+        GTargetWL = My.Settings.GWLtarget
+        BTargetWL = My.Settings.BWLtarget
+        LTargetWL = My.Settings.LWLTarget
+        DialogResult = System.Windows.Forms.DialogResult.OK
+        Close()
+    End Sub
+
+    Private Sub BuCancel_Click(sender As Object, e As EventArgs) Handles BuCancel.Click
+        DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Close()
+    End Sub
+
+End Class

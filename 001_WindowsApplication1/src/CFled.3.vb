@@ -124,7 +124,7 @@ Partial Public Class CFLed
         CmControl1.BluPhse = 0
     End Sub
 
-    Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click
+    Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click, BuSaveMenu.Click
         ' Camviewer is taken off TopMost so the modal dialog cannot sit hidden behind it. The
         ' saved state is put back afterwards.
         Dim savetm As Boolean = Camviewer.TopMost
@@ -768,7 +768,7 @@ Partial Public Class CFLed
         Camviewer.TopMost = savetm
     End Sub
 
-    Private Sub BuSaveMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BuSaveMenu.Click
+    Private Sub BuSaveMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim savetm As Boolean = Camviewer.TopMost
         Camviewer.TopMost = False
         Me.Focus()

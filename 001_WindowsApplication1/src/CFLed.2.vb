@@ -191,7 +191,6 @@ Partial Public Class CFLed
     ''' dongle poll and closes the camera window and the USB link.
     ''' </summary>
     Private Sub CFled_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ClosingDown = True
         If CapturingState <> CAPTURE_OFF Then StartStopCapture()
         CFLedobj.Stop_Click()
         CFLedobj.FormUpdateTimer.Enabled = False

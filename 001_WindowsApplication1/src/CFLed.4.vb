@@ -553,7 +553,7 @@ Partial Public Class CFLed
             LastSavedFile = savefilename
             CapturingState = CAPTURE_OFF
             RecTim.Enabled = False
-            ObRecord.BorderColour = Color.Gray
+            ObRecord.BorderColour = Color.DarkRed
             ObRecord.ShowSelectedState = False
             ObRecord.LabelText = "START CAPTURE"
             ObRecord.Invalidate()

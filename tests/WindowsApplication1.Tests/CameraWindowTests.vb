@@ -1,0 +1,97 @@
+Imports System.Runtime.InteropServices
+Imports WindowsApplication1
+
+<Collection("program")>
+Public Class CameraWindowTests
+    Private ReadOnly p As ProgramFixture
+    Private ReadOnly cam As USBcamForm
+
+    Public Sub New(p As ProgramFixture)
+        Me.p = p
+        cam = p.Main.Camviewer
+    End Sub
+
+    Private Function Row(y As Integer) As Byte()
+        Dim a(cam.AxActiveUSB1.SizeX * cam.AxActiveUSB1.GetBytesPerPixel - 1) As Byte
+        Marshal.Copy(New IntPtr(CLng(cam.AxActiveUSB1.GetImagePointer(0, y))), a, 0, a.Length)
+        Return a
+    End Function
+
+    <Fact>
+    Public Sub FramesArriveAndAreShown()
+        Dim frames As Integer = 0
+        Dim count As Cam_FrameAcquiredEventHandler = Sub() frames += 1
+        p.OnUI(Sub() AddHandler cam.Cam_FrameAcquired, count)
+        Assert.True(p.Until(Function() frames >= 3))
+        p.OnUI(Sub() RemoveHandler cam.Cam_FrameAcquired, count)
+        Assert.True(p.OnUI(Function() cam.AxActiveUSB1.Display AndAlso cam.AxActiveUSB1.Parent.Visible AndAlso cam.AxActiveUSB1.Width > 0))
+    End Sub
+
+    <Fact>
+    Public Sub ZoomDialogMagnificationReachesTheCamera()
+        Dim zoom As FrmDispZoom = p.OnUI(Function() WindowsApplication1.My.MyProject.Forms.FrmDispZoom)
+        p.OnUI(Sub() zoom.HScrollBar1.Value = 25)
+        Assert.Equal(0.25F, p.OnUI(Function() cam.AxActiveUSB1.Magnification))
+        Assert.Equal(cam.AxActiveUSB1.SizeX \ 4, p.OnUI(Function() cam.AxActiveUSB1.Width))
+    End Sub
+
+    <Fact>
+    Public Sub WithNoDongleThePictureIsScrambled()
+        Dim rows As New List(Of Byte())
+        Dim look As Cam_FrameAcquiredEventHandler = Sub() If rows.Count = 0 Then rows.AddRange({Row(0), Row(2), Row(cam.AxActiveUSB1.SizeY \ 2 And Not 1), Row(1)})
+        p.OnUI(Sub() AddHandler cam.Cam_FrameAcquired, look)
+        Assert.True(p.Until(Function() rows.Count > 0))
+        p.OnUI(Sub() RemoveHandler cam.Cam_FrameAcquired, look)
+        Assert.True(p.OnUI(Function() cam.laScramble.Visible))
+        ' Every other row carries the same noise, where the film frame has rows of its own.
+        Assert.Equal(rows(0), rows(1))
+        Assert.Equal(rows(0), rows(2))
+        Assert.NotEqual(rows(0), rows(3))
+    End Sub
+
+    <Fact>
+    Public Sub ACaptureWritesItsFramesAndItsTimingLog()
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "camcap" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Dim recorded As Integer = 0
+        Dim count As Cam_FrameRecordedEventHandler = Sub(f) recorded += 1
+        p.OnUI(Sub()
+                   WindowsApplication1.My.MySettings.Default.LogFiles = True
+                   AddHandler cam.Cam_FrameRecorded, count
+                   cam.StartCapture(IO.Path.Combine(dir, "seq.tif"), CAPTURE_noFPS)
+               End Sub)
+        Assert.True(p.Until(Function() recorded >= 3))
+        p.OnUI(Sub()
+                   cam.StopCapture = True
+                   RemoveHandler cam.Cam_FrameRecorded, count
+               End Sub)
+        Dim stills As String() = IO.Directory.GetFiles(dir, "seq*.tif")
+        Assert.Equal(recorded, stills.Length)
+        Dim log As String() = IO.File.ReadAllLines(IO.Path.Combine(dir, "seq.csv"))
+        Assert.Equal("RAWtime,camTimestamp,camFrameID,SyncByte", log(1))
+        Assert.True(log.Length >= recorded + 2)
+    End Sub
+
+    <Fact>
+    Public Sub AKeyPressedInTheCameraWindowReachesTheMainWindow()
+        Dim before As Integer = CurGGamma
+        p.Raise(cam, "OnKeyPress", New KeyPressEventArgs("."c))
+        Assert.Equal(Math.Min(before + 5, GAMMA_MAX), CurGGamma)
+        p.Raise(cam, "OnKeyPress", New KeyPressEventArgs(","c))
+        Assert.Equal(before, CurGGamma)
+    End Sub
+
+    <Fact>
+    Public Sub TheParadeReceivesDataWhileTheScopesAreOn()
+        p.Click(p.Main.ButHistoMenu)
+        Try
+            Assert.True(p.Until(Function() p.Main.RgbParadeClass1.HistoArray IsNot Nothing))
+            Dim w As Integer = p.OnUI(Function() p.Main.RgbParadeClass1.HistoDataWidth)
+            Assert.Equal((cam.AxActiveUSB1.SizeX \ 8) * 3, w)
+            Assert.Equal(w * 256, p.Main.RgbParadeClass1.HistoArray.Length)
+            Assert.Contains(p.Main.RgbParadeClass1.HistoArray, Function(b) b > 0)
+        Finally
+            p.Click(p.Main.ButHistoMenu)
+        End Try
+    End Sub
+End Class

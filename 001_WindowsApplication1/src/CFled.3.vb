@@ -823,7 +823,6 @@ Partial Public Class CFLed
     ''' </summary>
     Private Sub RcLED_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RcRedLED.MouseClick, RcGreenLED.MouseClick, RcBlueLED.MouseClick, RcMasterLED.MouseClick
         Dim knob As RotaryControl2 = sender
-        If Not knob.ChanEnabled Then Exit Sub
         If knob.KnobColour = Color.Gray Then
             knob.KnobColour = Color.DarkOrange
         Else
@@ -838,7 +837,7 @@ Partial Public Class CFLed
     ''' </summary>
     Private Sub RcLED_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RcRedLED.MouseWheel, RcGreenLED.MouseWheel, RcBlueLED.MouseWheel, RcMasterLED.MouseWheel
         Dim knob As RotaryControl2 = sender
-        If Not (knob.MouseActive And knob.ChanEnabled And knob.KnobColour = Color.DarkOrange) Then Exit Sub
+        If Not (knob.MouseActive And knob.KnobColour = Color.DarkOrange) Then Exit Sub
         Dim dir As Integer = If(e.Delta * WheelDirection < 0, 1, -1)
         Dim chanKnobs() As RotaryControl2 = {RcRedLED, RcGreenLED, RcBlueLED}
         For c As Integer = RED_CHAN To BLU_CHAN

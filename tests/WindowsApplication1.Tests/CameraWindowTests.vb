@@ -82,6 +82,18 @@ Public Class CameraWindowTests
     End Sub
 
     <Fact>
+    Public Sub TheFocusAidShowsTheMiddleOfTheFrame()
+        Dim before As Image = p.OnUI(Function() cam.PicCamDisplay.Image)
+        p.Click(p.Main.RcFocusAid)
+        Try
+            Assert.True(p.Until(Function() cam.PicCamDisplay.Visible AndAlso cam.PicCamDisplay.Image IsNot before))
+            Assert.Equal(New Size(456, 312), p.OnUI(Function() cam.PicCamDisplay.Image.Size))
+        Finally
+            p.Click(p.Main.RcFocusAid)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TheParadeReceivesDataWhileTheScopesAreOn()
         p.Click(p.Main.ButHistoMenu)
         Try

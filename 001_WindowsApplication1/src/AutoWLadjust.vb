@@ -13,12 +13,6 @@ Public Class AutoWLadjust
         My.Settings.GWLtarget = NudGreen.Value
         My.Settings.BWLtarget = NudBlue.Value
         My.Settings.LWLTarget = NudLuma.Value
-        ' The module copies were read from the settings only at start-up; updating them makes the
-        ' new targets take effect at once.
-        RTargetWL = My.Settings.RWLtarget
-        GTargetWL = My.Settings.GWLtarget
-        BTargetWL = My.Settings.BWLtarget
-        LTargetWL = My.Settings.LWLTarget
         DialogResult = System.Windows.Forms.DialogResult.OK
         Close()
     End Sub

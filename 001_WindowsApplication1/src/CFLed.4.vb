@@ -452,7 +452,8 @@ Partial Public Class CFLed
     ''' </summary>
     Public Sub AdjustRGBGamma()
         Dim gam() As Integer = {CurRGamma, CurGGamma, CurBGamma}
-        Dim bl As Single = If(My.Settings.BLgamStrch, LUTmax / 32.0F, 0)
+        Dim bl As Single = 0
+        If My.Settings.BLgamStrch Then bl = LUTmax / 32.0F
         LUTGraphGraphics.Clear(Color.Black)
         For c As Integer = 0 To 2
             Dim g As Double = gam(c) / 100 * CurGamma / 100 * CamGamFactor

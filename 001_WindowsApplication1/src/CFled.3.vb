@@ -838,7 +838,8 @@ Partial Public Class CFLed
     Private Sub RcLED_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RcRedLED.MouseWheel, RcGreenLED.MouseWheel, RcBlueLED.MouseWheel, RcMasterLED.MouseWheel
         Dim knob As RotaryControl2 = sender
         If Not (knob.MouseActive And knob.KnobColour = Color.DarkOrange) Then Exit Sub
-        Dim dir As Integer = If(e.Delta * WheelDirection < 0, 1, -1)
+        Dim dir As Integer = -1
+        If e.Delta * WheelDirection < 0 Then dir = 1
         Dim chanKnobs() As RotaryControl2 = {RcRedLED, RcGreenLED, RcBlueLED}
         For c As Integer = RED_CHAN To BLU_CHAN
             If knob Is RcMasterLED Or knob Is chanKnobs(c) Then
@@ -850,7 +851,9 @@ Partial Public Class CFLed
 
     Private Sub RcGamma_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RcGammaRed.MouseWheel, RcGammaGreen.MouseWheel, RcGammaBlue.MouseWheel, RcGammaMaster.MouseWheel
         If Not sender.MouseActive Then Exit Sub
-        StepGammas(If(e.Delta * WheelDirection < 0, GAMMA_STEP, -GAMMA_STEP), sender Is RcGammaRed Or sender Is RcGammaMaster, sender Is RcGammaGreen Or sender Is RcGammaMaster, sender Is RcGammaBlue Or sender Is RcGammaMaster)
+        Dim gamStep As Integer = -GAMMA_STEP
+        If e.Delta * WheelDirection < 0 Then gamStep = GAMMA_STEP
+        StepGammas(gamStep, sender Is RcGammaRed Or sender Is RcGammaMaster, sender Is RcGammaGreen Or sender Is RcGammaMaster, sender Is RcGammaBlue Or sender Is RcGammaMaster)
     End Sub
 
     ''' <summary>
@@ -869,7 +872,8 @@ Partial Public Class CFLed
     ''' </summary>
     Private Sub RcFPS_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RcFPS.MouseWheel
         If Not RcFPS.MouseActive Then Exit Sub
-        Dim dir As Integer = If(e.Delta * WheelDirection < 0, 1, -1)
+        Dim dir As Integer = -1
+        If e.Delta * WheelDirection < 0 Then dir = 1
         If RcFPS.KnobColour = Color.DarkOrange Then
             CFLedobj.WindSpeed = Math.Max(REEL_MIN_ON, Math.Min(1023, CFLedobj.WindSpeed + 10 * dir))
             CFLedobj.FastSliderMoving = True

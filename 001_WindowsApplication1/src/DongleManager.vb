@@ -61,7 +61,6 @@ Public Class DongleManager
                 Exit Do
             Else
                 Dim wasFound As Boolean = m_volFound
-                Dim wasOk As Boolean = m_okDongle
                 Call findDongle()
                 If m_volFound = True Then
                     GetSerialNumber(Dongle.driveLetter)
@@ -88,7 +87,7 @@ Public Class DongleManager
                     m_okDongle = False
                     m_volFound = False
                 End If
-                If m_okDongle <> wasOk Then worker.ReportProgress(0)
+                If m_volFound <> wasFound Then worker.ReportProgress(0)
                 Threading.Thread.Sleep(900)
             End If
         Loop
@@ -194,8 +193,8 @@ Public Class DongleManager
     End Structure
 
     ''' <summary>
-    ''' Runs on the thread that started the poll whenever okDongle changes, and hands the new state
-    ''' to the camera window.
+    ''' Runs on the thread that started the poll whenever the dongle's volume comes or goes, and
+    ''' hands okDongle to the camera window.
     ''' </summary>
     Private Sub BackgroundWorker1_ProgressChanged(sender As Object, e As ProgressChangedEventArgs) Handles BackgroundWorker1.ProgressChanged
         CFLed.Camviewer.ValidDongle = m_okDongle

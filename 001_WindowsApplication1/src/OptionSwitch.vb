@@ -42,17 +42,6 @@ Public Class OptionSwitch
         MyBase.OnClick(e)
     End Sub
 
-    ' The second click of a quick pair comes as a double click; it counts as a click.
-    Protected Overrides Sub OnDoubleClick(ByVal e As EventArgs)
-        OnClick(e)
-        MyBase.OnDoubleClick(e)
-    End Sub
-
-    Protected Overrides Sub OnMouseDoubleClick(ByVal e As MouseEventArgs)
-        OnMouseClick(e)
-        MyBase.OnMouseDoubleClick(e)
-    End Sub
-
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
         MyBase.OnPaint(e)
         If Width < 4 Or Height < 4 Then Exit Sub
@@ -67,14 +56,24 @@ Public Class OptionSwitch
         path.AddArc(track.Right - d, track.Y, d, d, 270, 180)
         path.CloseFigure()
 
-        Dim trackBrush As New SolidBrush(If(m_SwitchOn, OnColour, Color.FromArgb(40, 40, 40)))
-        Dim ringPen As New Pen(If(m_SwitchOn, OnRingColour, Color.Gray), 2)
-        Dim knobBrush As New SolidBrush(If(Enabled, Color.WhiteSmoke, Color.DarkGray))
+        ' The knob sits at the left when off and at the right when on.
+        Dim trackColour As Color = Color.FromArgb(40, 40, 40)
+        Dim ringColour As Color = Color.Gray
+        Dim knobX As Integer = track.X
+        If m_SwitchOn Then
+            trackColour = OnColour
+            ringColour = OnRingColour
+            knobX = track.Right - d
+        End If
+        Dim knobColour As Color = Color.DarkGray
+        If Enabled Then knobColour = Color.WhiteSmoke
+        Dim trackBrush As New SolidBrush(trackColour)
+        Dim ringPen As New Pen(ringColour, 2)
+        Dim knobBrush As New SolidBrush(knobColour)
         g.FillPath(trackBrush, path)
         g.DrawPath(ringPen, path)
 
-        ' The knob sits at the left when off and at the right when on.
-        Dim knob As New Rectangle(If(m_SwitchOn, track.Right - d, track.X), track.Y, d, d)
+        Dim knob As New Rectangle(knobX, track.Y, d, d)
         knob.Inflate(-2, -2)
         g.FillEllipse(knobBrush, knob)
         g.DrawEllipse(Pens.DimGray, knob)

@@ -4,8 +4,7 @@ Imports System.Drawing.Drawing2D
 
 ''' <summary>
 ''' A rounded push button. A click latches ShowSelectedState before Click and MouseClick are raised
-''' (the forms clear the other buttons in MouseDown first); code clears it. A disabled button does
-''' nothing.
+''' (the forms clear the other buttons in MouseDown first); code clears it.
 ''' </summary>
 Public Class OvalButton
     Inherits Control
@@ -13,7 +12,6 @@ Public Class OvalButton
     Private m_ShowSelectedState As Boolean = False
     Private m_Pressed As Boolean = False
     Private m_LabelText As String = ""
-    Private WithEvents PressTimer As New System.Windows.Forms.Timer With {.Interval = 150}
 
     Public Property BorderColour() As Color = Color.DimGray
 
@@ -38,32 +36,18 @@ Public Class OvalButton
     End Property
 
     ''' <summary>
-    ''' True shows a short press and leaves the button selected, raising no click: the caller has
-    ''' already done the button's action.
+    ''' True latches the button as a click does, raising no click: the caller does the button's
+    ''' action after it, as a click's handler does.
     ''' </summary>
     Public WriteOnly Property ClickSim() As Boolean
         Set(ByVal value As Boolean)
-            If Not value Or Not Enabled Then Exit Property
-            m_Pressed = True
-            ShowSelectedState = True
-            PressTimer.Start()
+            If value Then ShowSelectedState = True
         End Set
     End Property
 
     Public Sub New()
         SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
         ForeColor = Color.White
-    End Sub
-
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        If disposing Then PressTimer.Dispose()
-        MyBase.Dispose(disposing)
-    End Sub
-
-    Private Sub PressTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles PressTimer.Tick
-        PressTimer.Stop()
-        m_Pressed = False
-        Invalidate()
     End Sub
 
     Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
@@ -73,19 +57,8 @@ Public Class OvalButton
     End Sub
 
     Protected Overrides Sub OnClick(ByVal e As EventArgs)
-        If Enabled Then ShowSelectedState = True
+        ShowSelectedState = True
         MyBase.OnClick(e)
-    End Sub
-
-    ' The second click of a quick pair comes as a double click; it counts as a click.
-    Protected Overrides Sub OnDoubleClick(ByVal e As EventArgs)
-        OnClick(e)
-        MyBase.OnDoubleClick(e)
-    End Sub
-
-    Protected Overrides Sub OnMouseDoubleClick(ByVal e As MouseEventArgs)
-        OnMouseClick(e)
-        MyBase.OnMouseDoubleClick(e)
     End Sub
 
     Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)

@@ -104,7 +104,14 @@ Public Class RotaryControl2
         Dim cx As Single = knob.X + d / 2.0F
         Dim cy As Single = knob.Y + d / 2.0F
 
-        Dim face As Color = If(m_ChanEnabled, m_KnobColour, Color.DimGray)
+        Dim face As Color = Color.DimGray
+        Dim lineColour As Color = Color.Gray
+        Dim textColour As Color = Color.Gray
+        If m_ChanEnabled Then
+            face = m_KnobColour
+            lineColour = Color.White
+            textColour = ForeColor
+        End If
         Dim faceBrush As New LinearGradientBrush(knob, ControlPaint.Light(face), ControlPaint.Dark(face), 90.0F)
         Dim rimPen As New Pen(Color.FromArgb(30, 30, 30), 2)
         g.FillEllipse(faceBrush, knob)
@@ -113,13 +120,13 @@ Public Class RotaryControl2
         ' The pointer runs from 60% to 90% of the radius.
         Dim a As Double = m_PointerAngle * Math.PI / 180
         Dim rad As Single = d / 2.0F
-        Dim pointerPen As New Pen(If(m_ChanEnabled, Color.White, Color.Gray), Math.Max(2, d \ 12))
+        Dim pointerPen As New Pen(lineColour, Math.Max(2, d \ 12))
         pointerPen.StartCap = LineCap.Round
         pointerPen.EndCap = LineCap.Round
         g.DrawLine(pointerPen, cx + CSng(Math.Sin(a)) * rad * 0.6F, cy - CSng(Math.Cos(a)) * rad * 0.6F,
                    cx + CSng(Math.Sin(a)) * rad * 0.9F, cy - CSng(Math.Cos(a)) * rad * 0.9F)
 
-        Dim textBrush As New SolidBrush(If(m_ChanEnabled, ForeColor, Color.Gray))
+        Dim textBrush As New SolidBrush(textColour)
         Dim sf As New StringFormat()
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Center

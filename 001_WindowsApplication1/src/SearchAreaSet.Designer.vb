@@ -54,6 +54,8 @@ Partial Class SearchAreaSet
         '
         'NudX
         '
+        Me.NudX.Maximum = New Decimal(New Integer() {2048, 0, 0, 0})
+        Me.NudX.Minimum = New Decimal(New Integer() {2048, 0, 0, -2147483648})
         Me.NudX.Location = New System.Drawing.Point(151, 38)
         Me.NudX.Name = "NudX"
         Me.NudX.Size = New System.Drawing.Size(72, 20)
@@ -71,6 +73,8 @@ Partial Class SearchAreaSet
         '
         'NudY
         '
+        Me.NudY.Maximum = New Decimal(New Integer() {2048, 0, 0, 0})
+        Me.NudY.Minimum = New Decimal(New Integer() {2048, 0, 0, -2147483648})
         Me.NudY.Location = New System.Drawing.Point(151, 64)
         Me.NudY.Name = "NudY"
         Me.NudY.Size = New System.Drawing.Size(72, 20)

@@ -15,16 +15,7 @@ Public Class SearchAreaSet
         Me.TopMost = True
         MeShown = False
         m_S8 = CFLed.Camviewer.S8_R8
-        ' The camera reads its search area at column X * 2 and row Y + the gauge's start offset,
-        ' straight from the frame buffer, so the largest area of each gauge (USBcamform.3.vb S8_R8)
-        ' must stay inside the sensor. The column may be rounded up by 5 to a 6-pixel group.
-        Dim areaW As Integer = 960
-        Dim areaH As Integer = 888
-        Dim offY As Integer = SearchStartR8offsetY
         If m_S8 Then
-            areaW = 576
-            areaH = 1008
-            offY = SearchStartS8offsetY
             LaFilm.Text = "Super 8"
             m_SavedX = My.Settings.S8SearchX
             m_SavedY = My.Settings.S8SearchY
@@ -33,18 +24,14 @@ Public Class SearchAreaSet
             m_SavedX = My.Settings.R8SearchX
             m_SavedY = My.Settings.R8SearchY
         End If
-        NudX.Minimum = 0
-        NudX.Maximum = Math.Max(0, (CFLed.Camviewer.SensorWidth - areaW - 6) \ 2)
-        NudY.Minimum = -offY
-        NudY.Maximum = Math.Max(-offY, CFLed.Camviewer.SensorHeight - areaH - offY - 1)
-        NudX.Value = Math.Min(Math.Max(m_SavedX, NudX.Minimum), NudX.Maximum)
-        NudY.Value = Math.Min(Math.Max(m_SavedY, NudY.Minimum), NudY.Maximum)
+        NudX.Value = m_SavedX
+        NudY.Value = m_SavedY
         MeShown = True
     End Sub
 
     ''' <summary>
-    ''' The camera reads the settings on every frame, so the search area follows while the values
-    ''' change.
+    ''' Each change is stored at once in the settings that the camera's sprocket search reads;
+    ''' Cancel puts the saved values back.
     ''' </summary>
     Private Sub Nud_ValueChanged(sender As Object, e As EventArgs) Handles NudX.ValueChanged, NudY.ValueChanged
         If MeShown Then StoreValues(NudX.Value, NudY.Value)

@@ -46,17 +46,10 @@ Partial Public Class USBcamForm
     Private ScrambleRnd As New Random()
 
     ''' <summary>
-    ''' Licence gate, run on every frame while no valid dongle is present: the notice shows and every
-    ''' other row of the processed frame is overwritten with one row of noise before it is drawn or recorded.
+    ''' Licence gate, run on every frame while no valid dongle is present: every other row of the
+    ''' processed frame is overwritten with one row of noise before it is drawn or recorded.
     ''' </summary>
     Private Sub Scramble()
-        If Not laScramble.Visible Then
-            If laScramble.InvokeRequired Then
-                laScramble.BeginInvoke(New MethodInvoker(Sub() laScramble.Visible = True))
-            Else
-                laScramble.Visible = True
-            End If
-        End If
         Try
             Dim w As Integer = AxActiveUSB1.SizeX * AxActiveUSB1.GetBytesPerPixel
             Dim row(w - 1) As Byte
@@ -99,9 +92,11 @@ Partial Public Class USBcamForm
             scopesBusy = True
             Try
                 Dim bpp As Integer = AxActiveUSB1.GetBytesPerPixel
-                Dim chans As Integer = If(bpp Mod 3 = 0, 3, 1)
+                Dim chans As Integer = 1
+                If bpp Mod 3 = 0 Then chans = 3
                 Dim wide As Boolean = bpp \ chans = 2
-                Dim shift As Integer = If(wide, AxActiveUSB1.GetBitsPerChannel - 8, 0)
+                Dim shift As Integer = 0
+                If wide Then shift = AxActiveUSB1.GetBitsPerChannel - 8
                 Dim cols As Integer = AxActiveUSB1.SizeX \ decimate
                 Dim rows As Integer = AxActiveUSB1.SizeY \ decimate
                 Dim w As Integer = cols * 3
@@ -114,7 +109,11 @@ Partial Public Class USBcamForm
                     For c As Integer = 0 To cols - 1
                         For k As Integer = 0 To 2
                             Dim p As Integer = c * decimate * bpp + (k Mod chans) * (bpp \ chans)
-                            bgr(k) = Math.Min(255, If(wide, BitConverter.ToUInt16(line, p) >> shift, line(p)))
+                            If wide Then
+                                bgr(k) = Math.Min(255, BitConverter.ToUInt16(line, p) >> shift)
+                            Else
+                                bgr(k) = line(p)
+                            End If
                             Dim cell As Integer = bgr(k) * w + (2 - k) * cols + c
                             parade(cell) = Math.Min(255, parade(cell) + 64)
                         Next
@@ -137,7 +136,6 @@ Partial Public Class USBcamForm
         InitCamForm()
         Magnification = My.Settings.ADCmag
         ResizeWindow(My.Settings.ADCmag)
-        laScramble.Visible = Not m_ValidDongle
         CamAcquire = True
     End Sub
 

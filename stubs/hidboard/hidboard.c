@@ -283,14 +283,6 @@ uint32_t SetThreadExecutionState(uint32_t flags)
     return prev;
 }
 
-/* For tests: copy n bytes of the flash image written in bootloader state, starting at addr. */
-int hidboard_flash_read(uint32_t addr, uint8_t *buf, int n)
-{
-    power_up();
-    for (int i = 0; i < n; i++) buf[i] = flash[(addr + i) & 0xFFFF];
-    return n;
-}
-
 /* Mono tries the W name first for CharSet.Unicode imports. */
 #define W(ret, name, args) ret name##W args __attribute__((alias(#name)))
 W(void *, SetupDiGetClassDevs, (const GUID *, const void *, void *, uint32_t));

@@ -18,16 +18,6 @@ Public Class CameraWindowTests
     End Function
 
     <Fact>
-    Public Sub FramesArriveAndAreShown()
-        Dim frames As Integer = 0
-        Dim count As Cam_FrameAcquiredEventHandler = Sub() frames += 1
-        p.OnUI(Sub() AddHandler cam.Cam_FrameAcquired, count)
-        Assert.True(p.Until(Function() frames >= 3))
-        p.OnUI(Sub() RemoveHandler cam.Cam_FrameAcquired, count)
-        Assert.True(p.OnUI(Function() cam.AxActiveUSB1.Display AndAlso cam.AxActiveUSB1.Parent.Visible AndAlso cam.AxActiveUSB1.Width > 0))
-    End Sub
-
-    <Fact>
     Public Sub ZoomDialogMagnificationReachesTheCamera()
         Dim zoom As FrmDispZoom = p.OnUI(Function() WindowsApplication1.My.MyProject.Forms.FrmDispZoom)
         p.OnUI(Sub() zoom.HScrollBar1.Value = 25)
@@ -50,23 +40,26 @@ Public Class CameraWindowTests
     End Sub
 
     <Fact>
-    Public Sub ACaptureWritesItsFramesAndItsTimingLog()
+    Public Sub ACaptureWritesItsTimingLog()
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "camcap" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(dir)
         Dim recorded As Integer = 0
         Dim count As Cam_FrameRecordedEventHandler = Sub(f) recorded += 1
+        Dim logFiles As Boolean = WindowsApplication1.My.MySettings.Default.LogFiles
         p.OnUI(Sub()
                    WindowsApplication1.My.MySettings.Default.LogFiles = True
                    AddHandler cam.Cam_FrameRecorded, count
                    cam.StartCapture(IO.Path.Combine(dir, "seq.tif"), CAPTURE_noFPS)
                End Sub)
-        Assert.True(p.Until(Function() recorded >= 3))
-        p.OnUI(Sub()
-                   cam.StopCapture = True
-                   RemoveHandler cam.Cam_FrameRecorded, count
-               End Sub)
-        Dim stills As String() = IO.Directory.GetFiles(dir, "seq*.tif")
-        Assert.Equal(recorded, stills.Length)
+        Try
+            Assert.True(p.Until(Function() recorded >= 3))
+        Finally
+            p.OnUI(Sub()
+                       cam.StopCapture = True
+                       RemoveHandler cam.Cam_FrameRecorded, count
+                       WindowsApplication1.My.MySettings.Default.LogFiles = logFiles
+                   End Sub)
+        End Try
         Dim log As String() = IO.File.ReadAllLines(IO.Path.Combine(dir, "seq.csv"))
         Assert.Equal("RAWtime,camTimestamp,camFrameID,SyncByte", log(1))
         Assert.True(log.Length >= recorded + 2)

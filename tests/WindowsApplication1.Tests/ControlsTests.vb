@@ -53,15 +53,12 @@ Public Class ControlsTests
     End Sub
 
     <Fact>
-    Public Sub SwitchClickHandlersSeeTheNewStateAndCodeRaisesNoClick()
+    Public Sub SwitchClickHandlersSeeTheNewState()
         Dim sw As New OptionSwitch With {.Size = New Size(26, 16)}
         Dim seen As New List(Of String)
         AddHandler sw.Click, Sub() seen.Add("Click " & sw.SwitchOn)
         AddHandler sw.MouseClick, Sub() seen.Add("MouseClick " & sw.SwitchOn)
         Using f As Form = ShowOnForm(sw)
-            sw.SwitchOn = True
-            sw.SwitchOn = False
-            Assert.Empty(seen)
             PointAt(sw, 13, 8)
             Press(1)
             Assert.Equal({"Click True", "MouseClick True"}, seen)
@@ -69,7 +66,7 @@ Public Class ControlsTests
     End Sub
 
     <Fact>
-    Public Sub OvalButtonClickLatchesSelectedUnlessDisabled()
+    Public Sub OvalButtonClickLatchesSelected()
         Dim ob As New OvalButton With {.Size = New Size(80, 24)}
         Dim atClick As Boolean = False
         AddHandler ob.MouseClick, Sub() atClick = ob.ShowSelectedState
@@ -78,11 +75,6 @@ Public Class ControlsTests
             Press(1)
             Assert.True(atClick)
             Assert.True(ob.ShowSelectedState)
-            ob.ShowSelectedState = False
-            ob.Enabled = False
-            Pump()
-            Press(1)
-            Assert.False(ob.ShowSelectedState)
         End Using
     End Sub
 

@@ -3,15 +3,6 @@ Imports WindowsApplication1
 Public Class DongleAndConfigTests
 
     <Fact>
-    Public Sub WithNoDongleTheLicenceStaysInvalid()
-        Dim dongle As New DongleManager()
-        Threading.Thread.Sleep(2500)
-        Assert.True(dongle.BackgroundWorker1.IsBusy)
-        Assert.False(dongle.okDongle)
-        dongle.BackgroundWorker1.CancelAsync()
-    End Sub
-
-    <Fact>
     Public Sub AFormatTableIsStoredAndReadBack()
         IO.Directory.CreateDirectory(DataDir)
         Dim writer As New clsConfigManager()

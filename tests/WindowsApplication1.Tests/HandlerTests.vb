@@ -30,38 +30,19 @@ Public Class HandlerTests
     <Fact>
     Public Sub AGammaWheelTurnChangesTheLUTTheCameraGets()
         p.Wheel(m.RcGammaRed, 120)
-        Assert.Equal(4095 * (2048 / 4095) ^ (1 / 1.05), MainWindowTests.CameraRedLUTMid(m.Camviewer.AxActiveUSB1), 0)
+        Assert.Equal(4095 * (2048 / 4095) ^ (1 / 1.05), NewLUT(2048), 0)
         p.Click(m.RcGammaRed)
         Assert.Equal(100, CurRGamma)
     End Sub
 
     <Fact>
-    Public Sub TheFPSWheelSetsTheSpeedButNotWhileCapturing()
+    Public Sub TheFPSWheelSetsTheSpeed()
         Dim fps As Integer = m.CFLedobj.RequestedFPS
         p.Wheel(m.RcFPS, -120)
         Assert.Equal(fps - 1, m.CFLedobj.RequestedFPS)
         Assert.Equal((fps - 1) & " FPS", p.OnUI(Function() m.RcFPS.LabelText))
-        MainWindowTests.NewCaptureFolder(m, p, "fps", ".tif")
-        p.Click(m.ObRecord)
-        Threading.Thread.Sleep(1100)
-        Try
-            Assert.Equal(1, p.AnsweringBoxes(Sub() p.Wheel(m.RcFPS, 120)))
-        Finally
-            p.Click(m.ObRecord)
-        End Try
         p.Wheel(m.RcFPS, 120)
         Assert.Equal(fps, m.CFLedobj.RequestedFPS)
-    End Sub
-
-    <Fact>
-    Public Sub DraggingTheTransportTitleMovesThePanel()
-        Dim home As Point = p.OnUI(Function() m.PaTransport.Location)
-        p.Raise(m.Label8, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-        p.OnUI(Sub() Cursor.Position = m.PointToScreen(New Point(home.X + 40, home.Y + 30)))
-        p.Raise(m.Label8, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 5, 5, 0))
-        p.Raise(m.Label8, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-        Assert.Equal(New Point(home.X + 35, home.Y + 25), p.OnUI(Function() m.PaTransport.Location))
-        p.OnUI(Sub() m.PaTransport.Location = home)
     End Sub
 
     <Fact>

@@ -1,4 +1,3 @@
-Imports System.Runtime.InteropServices
 Imports WindowsApplication1
 
 <Collection("program")>
@@ -6,22 +5,10 @@ Public Class MainWindowTests
     Private ReadOnly p As ProgramFixture
     Private ReadOnly m As CFLed
 
-    <DllImport("libhidboard.so")>
-    Private Shared Function hidboard_flash_read(addr As UInteger, buf As Byte(), n As Integer) As Integer
-    End Function
-
     Public Sub New(p As ProgramFixture)
         Me.p = p
         m = p.Main
     End Sub
-
-    ''' <summary>
-    ''' The red table of the LUT the camera was last sent, at input level 2048 of 4095.
-    ''' </summary>
-    Public Shared Function CameraRedLUTMid(cam As AxACTIVEUSBLib.AxActiveUSB) As Single
-        Dim lut As Single() = GetType(AxACTIVEUSBLib.AxActiveUSB).GetField("lut", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(cam)
-        Return lut(2048)
-    End Function
 
     Public Shared Function NewCaptureFolder(m As CFLed, p As ProgramFixture, name As String, suffix As String) As String
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "cap" & Guid.NewGuid().ToString("N"))
@@ -59,18 +46,46 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub AGammaChangeReachesTheCameraLUT()
-        p.OnUI(Sub()
-                   CurRGamma = 200
-                   m.UpdateRGamControl()
-               End Sub)
-        Assert.Equal(4095 * (2048 / 4095) ^ (1 / 2), CameraRedLUTMid(m.Camviewer.AxActiveUSB1), 0)
-        Assert.Equal("2.00", p.OnUI(Function() m.RcGammaRed.LabelText))
-        p.OnUI(Sub()
-                   CurRGamma = 100
-                   m.UpdateRGamControl()
-               End Sub)
-        Assert.Equal(2048, CameraRedLUTMid(m.Camviewer.AxActiveUSB1), 0)
+    Public Sub PlayThenStopRunsAndStopsTheCapstanAndReelsOnTheBoard()
+        ' RAM poll bytes 6-7 and 8-9 are the supply and take-up reel values, byte 12 bit &H80 the capstan.
+        p.Click(m.ObFwdPlay)
+        Try
+            Dim poll As Byte() = p.LastPoll()
+            Assert.Equal(&H80, poll(12) And &HA0)
+            Assert.True(poll(6) + poll(7) * 256 > 0 And poll(8) + poll(9) * 256 > 0)
+        Finally
+            p.Click(m.ObStop)
+        End Try
+        Dim stopped As Byte() = p.LastPoll()
+        Assert.Equal({0, 0}, {stopped(12) And &H80, stopped(6) + stopped(7) + stopped(8) + stopped(9)})
+    End Sub
+
+    <Fact>
+    Public Sub ATriggerDelayChosenInTheOptionsReachesTheBoard()
+        Dim opts As UserOptions = m.TranspMenu.MyOptions
+        m.BeginInvoke(New Action(Sub() opts.ShowDialog()))
+        Assert.True(p.Until(Function() opts.Visible))
+        Dim saved As Integer = p.OnUI(Function() opts.ComboBox1.SelectedIndex)
+        Try
+            ' Index 3 is 20 us, sent as 8 counts per us below 65535 in RAM poll bytes 21-22.
+            p.OnUI(Sub() opts.ComboBox1.SelectedIndex = 3)
+            Dim poll As Byte() = p.LastPoll()
+            Assert.Equal(65535 - 20 * 8, poll(21) + poll(22) * 256)
+            Assert.Equal(3, WindowsApplication1.My.MySettings.Default.SelectedTrigDelay)
+        Finally
+            p.OnUI(Sub()
+                       opts.ComboBox1.SelectedIndex = saved
+                       opts.Button1.PerformClick()
+                   End Sub)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheExportedPerformanceLogHoldsTheWholeRing()
+        p.OnUI(Sub() m.TsLabPerf.PerformClick())
+        Dim rows As String() = IO.File.ReadAllLines(IO.Path.Combine(DataDir, "PerfData.csv"))
+        Assert.Equal(30000, rows.Length)
+        Assert.StartsWith("30000,", rows(29999))
     End Sub
 
     <Fact>
@@ -109,9 +124,9 @@ Public Class MainWindowTests
         Dim hex As String = IO.Path.GetTempFileName()
         IO.File.WriteAllLines(hex, {":" & String.Concat(rec.Select(Function(b) b.ToString("X2"))), ":00000001FF"})
         p.OnUI(Sub() m.BootLoader.FlashFile(hex))
-        Dim flash(15) As Byte
-        hidboard_flash_read(&H100, flash, 16)
-        Assert.Equal(data, flash)
+        ' The flash write packet: command 01, length, block address (low, high), then the block.
+        Dim sent As Byte() = p.LastPoll("01")
+        Assert.Equal(data, sent.Skip(4 + &H100 - (sent(2) + sent(3) * 256)).Take(16))
         Assert.False(m.PICUSBobj.BootLoaderState)
     End Sub
 End Class

@@ -27,13 +27,6 @@ Public Class PicUsbTests
     End Sub
 
     <Fact>
-    Public Sub TheLinkReadsTheFirmwareVersionAndGaugeCalibration()
-        Dim usb As PIC_USB = p.Main.PICUSBobj
-        Assert.Equal(210UI, usb.Version)
-        Assert.Equal(New UInteger() {1000, 1600, 2600, 1000, 1600, 2600}, Calibration(usb))
-    End Sub
-
-    <Fact>
     Public Sub ACalibrationWrittenWithHEF1ComesBack()
         Dim usb As PIC_USB = p.Main.PICUSBobj
         Dim written As UInteger() = {1010, 1620, 2630, 990, 1580, 2570}

@@ -94,15 +94,16 @@ Public Class ProgramFixture
     End Function
 
     ''' <summary>
-    ''' The last RAM poll the board received, as the bytes of its packet (command first).
+    ''' The last packet of the command (two hex digits, the RAM poll unless given) the board
+    ''' received, as its bytes (command first).
     ''' </summary>
-    Public Function LastPoll() As Byte()
+    Public Function LastPoll(Optional command As String = "05") As Byte()
         Thread.Sleep(100)
         Using r As New IO.StreamReader(New IO.FileStream(BoardLog, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite))
             Dim last As String = Nothing
             Do Until r.EndOfStream
                 Dim l As String = r.ReadLine()
-                If l.StartsWith("> 00 82 05") Then last = l
+                If l.StartsWith("> 00 82 " & command) Then last = l
             Loop
             Return last.Substring(8).Split(" "c).Select(Function(h) Convert.ToByte(h, 16)).ToArray()
         End Using

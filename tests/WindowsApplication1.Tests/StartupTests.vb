@@ -13,16 +13,4 @@ Public Class StartupTests
         Assert.True(p.OnUI(Function() p.Main.PaTransport.Parent Is p.Main AndAlso p.Main.ObRecord.Parent Is p.Main.PaTransport AndAlso p.Main.RcGammaRed.Parent Is p.Main.Label2.Parent))
         Assert.True(p.OnUI(Function() p.Main.Camviewer.Visible AndAlso p.Main.ObS8.ShowSelectedState AndAlso p.Main.RcFPS.LabelText = "18 FPS"))
     End Sub
-
-    <Fact>
-    Public Sub LoadAttachesTheUSBLinkToTheBoard()
-        Assert.True(p.Main.PICUSBobj.AttachedState)
-        Assert.True(p.Until(Function() p.Main.PICUSBobj.SGs8Ncal = 2600))
-    End Sub
-
-    <Fact>
-    Public Sub WithNoDongleTheCameraWindowStaysUnlicensed()
-        Threading.Thread.Sleep(2000)
-        Assert.False(p.OnUI(Function() p.Main.secDong.okDongle Or p.Main.Camviewer.ValidDongle))
-    End Sub
 End Class

@@ -3313,7 +3313,7 @@ Partial Class CFLed
         Me.OsRoberts.OnColour = System.Drawing.Color.LightGray
         Me.OsRoberts.OnRingColour = System.Drawing.Color.DarkOrange
         Me.OsRoberts.Size = New System.Drawing.Size(26, 16)
-        Me.OsRoberts.SwitchOn = False
+        Me.OsRoberts.SwitchOn = True
         Me.OsRoberts.TabIndex = 3
         Me.OsRoberts.TabStop = False
         '

@@ -302,6 +302,7 @@ Partial Public Class CFLed
         TSSLaFilmType.Text = "R8"
         UpdateFilmType("R8")
         My.Settings.FilmType = "R8"
+        setPictorR8()
     End Sub
 
     Private Sub ObR8_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ObR8.MouseClick
@@ -332,6 +333,7 @@ Partial Public Class CFLed
         TSSLaFilmType.Text = "S8"
         UpdateFilmType("S8")
         My.Settings.FilmType = "S8"
+        setPictorS8()
     End Sub
 
     Private Sub ObS8_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ObS8.MouseClick
@@ -432,8 +434,9 @@ Partial Public Class CFLed
                 CFLedobj.FwdPlay_Click()
                 Me.ObFwdPlay.ClickSim = True
             Case "F5"
-                StartStopCapture()
+                ' Latched first, as a click does before its handler; a stop then clears it.
                 Me.ObRecord.ClickSim = True
+                StartStopCapture()
             Case "F8"
             Case "F7"
             ' Keys.ToString gives "Oemcomma" and "OemPeriod" for these keys, so the "<", ",", ">"
@@ -776,6 +779,11 @@ Partial Public Class CFLed
         Camviewer.TopMost = savetm
     End Sub
 
+    Private Sub OsRoberts_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles OsRoberts.MouseClick
+        ' FocusDetectMode True is the edge (Sobel) filter.
+        Camviewer.FocusDetectMode = Not OsRoberts.SwitchOn
+    End Sub
+
     Private Sub OsLog_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles OsLog.MouseClick
         My.Settings.H_Log = OsLog.SwitchOn
 
@@ -975,8 +983,9 @@ Partial Public Class CFLed
     End Sub
 
     ''' <summary>
-    ''' Adds the recording's start time to the finished file's name, so that a file index that is
-    ''' reset (LaFileIndex double-click) and used again cannot overwrite it.
+    ''' Adds the recording's start time to the finished file's name, and to its timing log's, so
+    ''' that a file index that is reset (LaFileIndex double-click) and used again cannot overwrite
+    ''' them.
     ''' </summary>
     Private Sub RenameTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RenameTimer.Tick
         RenameTimer.Enabled = False
@@ -984,6 +993,7 @@ Partial Public Class CFLed
         Dim stamped As String = Path.Combine(Path.GetDirectoryName(LastSavedFile), Path.GetFileNameWithoutExtension(LastSavedFile) & RecordStartTime.ToString("_yyyyMMdd_HHmmss") & Path.GetExtension(LastSavedFile))
         Try
             File.Move(LastSavedFile, stamped)
+            If File.Exists(Path.ChangeExtension(LastSavedFile, ".csv")) Then File.Move(Path.ChangeExtension(LastSavedFile, ".csv"), Path.ChangeExtension(stamped, ".csv"))
             LastSavedFile = stamped
         Catch ex As IOException
         End Try

@@ -2,8 +2,9 @@ Imports System.Drawing
 Imports System.Windows.Forms
 
 ''' <summary>
-''' Shows the luma, red, green and blue histograms of the camera window's current frame. A timer
-''' repaints it five times a second while it is visible; each paint reads the histograms afresh.
+''' Shows the luma, red, green and blue histograms of the camera window's current frame, on a log
+''' scale while H_Log is set. A timer repaints it five times a second while it is visible; each
+''' paint reads the histograms afresh.
 ''' </summary>
 Public Class HistoClass
     Inherits Control
@@ -66,6 +67,7 @@ Public Class HistoClass
         Dim pts(255) As PointF
         For i As Integer = 0 To 255
             Dim level As Single = CSng(Math.Min(1.0, hist(i) / peak))
+            If My.Settings.H_Log Then level = CSng(Math.Min(1.0, Math.Log(1 + hist(i)) / Math.Log(1 + peak)))
             pts(i) = New PointF(i * (Width - 1) / 255.0F, (Height - 1) * (1 - level))
         Next
         Return pts

@@ -542,6 +542,8 @@ Partial Public Class USBcamForm
     Public WriteOnly Property StopCapture As Boolean
         Set(value As Boolean)
             If value Then
+                ' A capture still waiting for its first frame is not started afterwards.
+                startCapFlag = False
                 Try
                     AxActiveUSB1.StopCapture()
                 Catch ex As Exception

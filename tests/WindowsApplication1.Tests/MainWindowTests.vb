@@ -88,6 +88,78 @@ Public Class MainWindowTests
         Assert.StartsWith("30000,", rows(29999))
     End Sub
 
+    ''' <summary>
+    ''' The pixels of the histogram's luma fill, drawn as the control paints itself.
+    ''' </summary>
+    Private Function LumaFill() As Integer
+        Return p.OnUI(Function()
+                          Dim n As Integer = 0
+                          Using bmp As New Bitmap(m.HcHistogram.Width, m.HcHistogram.Height)
+                              m.HcHistogram.DrawToBitmap(bmp, New Rectangle(Point.Empty, bmp.Size))
+                              For x As Integer = 0 To bmp.Width - 1 Step 2
+                                  For y As Integer = 0 To bmp.Height - 1
+                                      If bmp.GetPixel(x, y).ToArgb = Color.FromArgb(110, 110, 110).ToArgb Then n += 1
+                                  Next
+                              Next
+                          End Using
+                          Return n
+                      End Function)
+    End Function
+
+    <Fact>
+    Public Sub TheLogSwitchDrawsTheHistogramOnALogScale()
+        Dim linear As Integer = LumaFill()
+        p.Click(m.OsLog)
+        Try
+            Assert.True(WindowsApplication1.My.MySettings.Default.H_Log)
+            Assert.True(LumaFill() > linear * 1.5)
+        Finally
+            p.Click(m.OsLog)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheMethodSwitchChoosesTheFocusFilter()
+        Dim sobel As Reflection.FieldInfo = GetType(USBcamForm).GetField("m_FocusDetectMode", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Assert.False(sobel.GetValue(m.Camviewer))
+        p.Click(m.OsRoberts)
+        Assert.True(sobel.GetValue(m.Camviewer))
+        p.Click(m.OsRoberts)
+        Assert.False(sobel.GetValue(m.Camviewer))
+    End Sub
+
+    <Fact>
+    Public Sub EachGaugeSendsAndShowsItsOwnFrameShift()
+        Dim settings As WindowsApplication1.My.MySettings = WindowsApplication1.My.MySettings.Default
+        Dim saved As Integer() = {settings.R8SprktShift, settings.S8SprktShift}
+        settings.R8SprktShift = 3
+        settings.S8SprktShift = 0
+        Try
+            p.Click(m.ObR8)
+            Dim r8 As Byte() = p.LastPoll()
+            Assert.Equal({"3", "False"}, p.OnUI(Function() {m.rcSprocketFrameShift.LabelText, m.Camviewer.S8_R8.ToString}))
+            p.Click(m.ObS8)
+            Dim s8 As Byte() = p.LastPoll()
+            Assert.Equal({"0", "True"}, p.OnUI(Function() {m.rcSprocketFrameShift.LabelText, m.Camviewer.S8_R8.ToString}))
+            ' Bytes 26-27 carry the shift; a shift of 0 sends the cap, 65526.
+            Assert.Equal({65526, 1}, {s8(26) + s8(27) * 256, Math.Sign(65526 - (r8(26) + r8(27) * 256))})
+        Finally
+            settings.R8SprktShift = saved(0)
+            settings.S8SprktShift = saved(1)
+            p.Click(m.ObS8)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub F5LightsTheRecordButtonWhileCapturingOnly()
+        NewCaptureFolder(m, p, "key", ".tif")
+        p.Raise(m, "OnKeyDown", New KeyEventArgs(Keys.F5))
+        Assert.Equal({"STOP CAPTURE", "True"}, p.OnUI(Function() {m.ObRecord.LabelText, m.ObRecord.ShowSelectedState.ToString}))
+        p.Raise(m, "OnKeyDown", New KeyEventArgs(Keys.F5))
+        Assert.Equal({"START CAPTURE", "False"}, p.OnUI(Function() {m.ObRecord.LabelText, m.ObRecord.ShowSelectedState.ToString}))
+        Assert.True(p.Until(Function() m.LaFileIndex.Text = "1" And Not m.RenameTimer.Enabled))
+    End Sub
+
     <Fact>
     Public Sub TheGaugeCannotChangeWhileTheFilmMovesAndTheUserIsToldOnce()
         p.Click(m.ObFwdPlay)

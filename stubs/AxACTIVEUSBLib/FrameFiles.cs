@@ -98,7 +98,7 @@ namespace AxACTIVEUSBLib
                         FrameDropped?.Invoke(this, EventArgs.Empty);
                         return;
                     }
-                    if (c.Avi == null) bmp.Save(Numbered(c.Path, c.Count), c.Still);
+                    if (c.Avi == null) SaveStill(bmp, Numbered(c.Path, c.Count), c.Still);
                 }
             c.Last = now;
             FrameRecorded?.Invoke(this, new _IActiveUSBEvents_FrameRecordedEvent(c.Count++));
@@ -140,7 +140,13 @@ namespace AxACTIVEUSBLib
 
         public void SaveImage(string filepath, int compression = 0)
         {
-            using (var bmp = FrameBitmap()) bmp.Save(filepath, ImageType(filepath));
+            using (var bmp = FrameBitmap()) SaveStill(bmp, filepath, ImageType(filepath));
+        }
+
+        // Through a managed file stream, as the AVI files are, so the path is opened like the program's other files.
+        static void SaveStill(Bitmap bmp, string path, ImageFormat format)
+        {
+            using (var f = File.Create(path)) bmp.Save(f, format);
         }
 
         public void SaveSettings(string profile) =>

@@ -140,7 +140,8 @@ Partial Public Class CFLed
 
     ''' <summary>
     ''' Starts the USB link once, shows the camera window, puts the saved settings into the controls
-    ''' that show them, and hands the licence dongle's state to the camera window.
+    ''' that show them and into the USB link, and hands the licence dongle's state to the camera
+    ''' window.
     ''' </summary>
     Private Sub CFled_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         PICUSBobj.InitPICUSB = True
@@ -173,9 +174,16 @@ Partial Public Class CFLed
         hsParadeGamma.Value = 105 - My.Settings.ParadeGamma
         OsBlackLevelStretch.SwitchOn = My.Settings.BLgamStrch
         OsLog.SwitchOn = My.Settings.H_Log
+        cbALAverage.Checked = My.Settings.ALaverage
         Panel6.Visible = My.Settings.CMvisible
         WheelDirection = My.Settings.ReverseMouseWheel
         TranspMenu.MyOptions.OptionSwitch1.SwitchOn = (WheelDirection = 1)
+        TranspMenu.MyOptions.ComboBox1.SelectedIndex = My.Settings.SelectedTrigDelay
+        PICUSBobj.TrigDelay = CUInt(TranspMenu.MyOptions.ComboBox1.SelectedItem)
+        PICUSBobj.MagicLaserMode = My.Settings.MLMactive
+        TranspMenu.MyOptions.OsMLM.SwitchOn = My.Settings.MLMactive
+        PICUSBobj.LeadingEdgeTrigger = My.Settings.LaserPosEdge
+        TranspMenu.MyOptions.OsSprocketEdge.SwitchOn = Not My.Settings.LaserPosEdge
 
         For c As Integer = RED_CHAN To BLU_CHAN
             RGBCActExposure(c) = NOM_EXP_COUNT

@@ -7,18 +7,25 @@ Imports WindowsApplication1
 ''' <summary>
 ''' Starts the program as it starts itself (My.MyApplication with CFLed as the main form) on its own
 ''' UI thread, once for all the tests of the "program" collection, with the board stand-in logging
-''' what the program sends, and closes it at the end. Tests reach the forms through OnUI.
+''' what the program sends and the settings at their defaults, and closes it at the end. Tests reach
+''' the forms through OnUI.
 ''' </summary>
 Public Class ProgramFixture
     Implements IDisposable
 
     Public ReadOnly BoardLog As String = IO.Path.Combine(IO.Path.GetTempPath(), "hidboard-test.log")
     Public Main As CFLed
-    Private ReadOnly ui As Thread
+    Private ui As Thread
 
     Public Sub New()
         IO.File.Delete(BoardLog)
         Environment.SetEnvironmentVariable("HIDBOARD_LOG", BoardLog)
+        ' The test host keeps its own user.config; an earlier run's saved values are not read.
+        WindowsApplication1.My.MySettings.Default.Reset()
+        Start()
+    End Sub
+
+    Public Sub Start()
         ui = New Thread(Sub() Call New WindowsApplication1.My.MyApplication().Run(New String() {}))
         ui.SetApartmentState(ApartmentState.STA)
         ui.Start()
@@ -108,9 +115,19 @@ Public Class ProgramFixture
         End Using
     End Function
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    ''' <summary>
+    ''' Closes the main window as the user does; the application then shuts down. Its USB link's
+    ''' worker, which only the end of the process stops, is left idle, so the board hears no more
+    ''' of it.
+    ''' </summary>
+    Public Sub Close()
         OnUI(Sub() Main.Close())
         ui.Join(30000)
+        Main.PICUSBobj.ComPacketTypeToSend = 0
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Close()
     End Sub
 End Class
 

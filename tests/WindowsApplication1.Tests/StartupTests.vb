@@ -25,4 +25,35 @@ Public Class StartupTests
         Threading.Thread.Sleep(2000)
         Assert.False(p.OnUI(Function() p.Main.secDong.okDongle Or p.Main.Camviewer.ValidDongle))
     End Sub
+
+    <Fact>
+    Public Sub AGaugeChosenIsSavedOnClosingAndShownAtTheNextStart()
+        p.Click(p.Main.ObR8)
+        p.Close()
+        Dim saved As String = New WindowsApplication1.My.MySettings().FilmType
+        p.Start()
+        Try
+            Assert.Equal("R8", saved)
+            Assert.True(p.OnUI(Function() p.Main.ObR8.ShowSelectedState))
+        Finally
+            p.Click(p.Main.ObS8)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheSavedTriggerDelayAndSprocketEdgeReachTheBoardAtStart()
+        p.Close()
+        WindowsApplication1.My.MySettings.Default.SelectedTrigDelay = 11
+        p.Start()
+        Try
+            Assert.True(p.Until(Function()
+                                    Dim poll As Byte() = p.LastPoll()
+                                    Return poll(21) + poll(22) * 256 = 65535 - 70 * 8
+                                End Function, 5, False))
+            Assert.False(p.OnUI(Function() p.Main.TranspMenu.MyOptions.OsSprocketEdge.SwitchOn))
+        Finally
+            WindowsApplication1.My.MySettings.Default.SelectedTrigDelay = 9
+            p.OnUI(Sub() p.Main.PICUSBobj.TrigDelay = 50)
+        End Try
+    End Sub
 End Class

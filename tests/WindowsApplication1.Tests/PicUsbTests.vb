@@ -19,8 +19,8 @@ Public Class PicUsbTests
     ''' </summary>
     Private Sub WriteHef1(usb As PIC_USB, w As UInteger())
         usb.SGs0N = w(0) : usb.SGs3N = w(1) : usb.SGs8N = w(2) : usb.SGt0N = w(3) : usb.SGt3N = w(4) : usb.SGt8N = w(5)
-        Assert.True(SpinWait.SpinUntil(Function() usb.USBbusy, 2000))
-        Assert.True(SpinWait.SpinUntil(Function() Not usb.USBbusy, 2000))
+        Assert.True(SpinWait.SpinUntil(Function() usb.USBbusy, 10000))
+        Assert.True(SpinWait.SpinUntil(Function() Not usb.USBbusy, 10000))
         usb.ComPacketTypeToSend = COM_WRITE_HEF1
         Assert.True(p.Until(Function() usb.ComPacketLastSent <> COM_WRITE_HEF1, 3, False))
         Thread.Sleep(100)

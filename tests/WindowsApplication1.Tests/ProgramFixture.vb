@@ -51,7 +51,11 @@ Public Class ProgramFixture
         Dim sw As Stopwatch = Stopwatch.StartNew()
         Do
             Try
-                If If(onUIthread, OnUI(cond), cond()) Then Return True
+                If onUIthread Then
+                    If OnUI(cond) Then Return True
+                ElseIf cond() Then
+                    Return True
+                End If
             Catch ex As InvalidOperationException
             End Try
             Thread.Sleep(50)

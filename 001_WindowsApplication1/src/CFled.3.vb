@@ -993,7 +993,8 @@ Partial Public Class CFLed
         Dim stamped As String = Path.Combine(Path.GetDirectoryName(LastSavedFile), Path.GetFileNameWithoutExtension(LastSavedFile) & RecordStartTime.ToString("_yyyyMMdd_HHmmss") & Path.GetExtension(LastSavedFile))
         Try
             File.Move(LastSavedFile, stamped)
-            If File.Exists(Path.ChangeExtension(LastSavedFile, ".csv")) Then File.Move(Path.ChangeExtension(LastSavedFile, ".csv"), Path.ChangeExtension(stamped, ".csv"))
+            Dim recLog As String = Path.ChangeExtension(LastSavedFile, ".csv")
+            If File.Exists(recLog) Then File.Move(recLog, Path.ChangeExtension(stamped, ".csv"))
             LastSavedFile = stamped
         Catch ex As IOException
         End Try

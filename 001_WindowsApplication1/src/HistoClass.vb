@@ -65,9 +65,14 @@ Public Class HistoClass
 
     Private Function CurvePoints(ByVal hist As Integer(), ByVal peak As Integer) As PointF()
         Dim pts(255) As PointF
+        Dim logScale As Boolean = My.Settings.H_Log
         For i As Integer = 0 To 255
-            Dim level As Single = CSng(Math.Min(1.0, hist(i) / peak))
-            If My.Settings.H_Log Then level = CSng(Math.Min(1.0, Math.Log(1 + hist(i)) / Math.Log(1 + peak)))
+            Dim level As Single
+            If logScale Then
+                level = CSng(Math.Min(1.0, Math.Log(1 + hist(i)) / Math.Log(1 + peak)))
+            Else
+                level = CSng(Math.Min(1.0, hist(i) / peak))
+            End If
             pts(i) = New PointF(i * (Width - 1) / 255.0F, (Height - 1) * (1 - level))
         Next
         Return pts

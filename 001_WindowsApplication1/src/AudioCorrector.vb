@@ -338,7 +338,7 @@ Public Class AudioCorrector
     ''' </summary>
     Public Function GetAudioLastError() As String
         Try
-            Select Case getState()
+            Select Case getLastError()
                 Case 1
                     Return "SERIAL_CONN_FAILED"
                 Case 2

@@ -230,7 +230,7 @@ Public Class CFLedRegisters
                             End If
                         Else
                             SetReelsToSlack()
-                            m_SetPWM = MIN_PWM
+                            CFLed.PICUSBobj.SetPWM = MIN_PWM
                             SetCapstanLock(False)
                             CFLed.DeselectAllTransportButtons()
                             CFLed.ObStop.ShowSelectedState = True
@@ -673,10 +673,12 @@ Public Class CFLedRegisters
 
             Case FWDPLAY, FWDPLAY_TENSION_PENDING, REVPLAY, REVPLAY_TENSION_PENDING
                 EnableAllButtonsNotFastSlider()
+                ' The play speed is kept before the lock sets the capstan PWM to MIN_PWM.
+                m_SetPWM = CFLed.PICUSBobj.SetPWM
                 SetCapstanLock(True)
                 ' The capstan is locked, then the reels wait about m_SetPWM × RampFactor ms. For
-                ' MAX_PWM 58327 that is about 564 ms, and for the initial 6882 about 66 ms. The
-                ' reels then hold at 126 for 200 ms before going slack.
+                ' MAX_PWM 58327 that is about 564 ms, and before play reaches speed (6881) about
+                ' 66 ms. The reels then hold at 126 for 200 ms before going slack.
                 DelayWait(Int(m_SetPWM * RampFactor) + 0.5)
                 SetReelsToNoSlack()
                 DelayWait(200)

@@ -262,7 +262,9 @@ Public Class CMControl
         By = 94 + (Int(Math.Sin((m_BluPhse + 30) * Deg2rad) * m_BluLev * m_Scale) + 0.5)
 
 
-        Dim themap As Bitmap = New Bitmap(My.Resources.CMdial2)
+        Dim dial As Bitmap = My.Resources.CMdial2
+        Dim themap As Bitmap = New Bitmap(dial)
+        dial.Dispose()
 
         ' White in the dial image becomes transparent so the dark grey cleared below shows
         ' through; the clear must come before the image is drawn.
@@ -468,6 +470,8 @@ Public Class CMControl
         MyGraphix.DrawImage(CMbuffer, rect1)
         MyGraphix.Dispose()
         themap.Dispose()
+        drawFont.Dispose()
+        drawBrush.Dispose()
         colorBlack.Dispose()
         colorgray.Dispose()
         colorcyan.Dispose()

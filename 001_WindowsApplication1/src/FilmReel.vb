@@ -88,6 +88,9 @@ Public Class FilmReel
         End If
 
         wineFont.Dispose()
+        wineBrush.Dispose()
+        noodlePen.Dispose()
+        round.Dispose()
 
         ReelColourBorderPen.Dispose()
         ReelDrawBrush.Dispose()

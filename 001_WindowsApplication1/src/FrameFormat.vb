@@ -373,9 +373,9 @@ Public Class FrameFormat
         '#### End of reversal adjustment
         Do100msDelay()
 
-        ' Acquisition is switched back on whatever its state was on entry. ROI setup and window
-        ' resize follow the new geometry.
-        CFLed.Camviewer.CamAcquire = True
+        ' Acquisition is put back to its state on entry. ROI setup and window resize follow the
+        ' new geometry.
+        CFLed.Camviewer.CamAcquire = CameraWasAcquiring
         CFLed.AutoSetROI()
         CFLed.BayerAlignROI()
 

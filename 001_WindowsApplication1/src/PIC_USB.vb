@@ -964,6 +964,7 @@ Partial Public Class PIC_USB
                                 ' First 4 bytes of the struct are the cbSize parameter. MSDN article about SetupDiGetClassDevs is misleading about that. Setting them wrongly results with "Error 122" in Windows 7 (a buffer too small)
                                 ' This is documented ("cbSize must be set to the size, in bytes, of the SP_DEVICE_INTERFACE_DETAIL_DATA structure.  This is 6 for x86 and 8 for x64."), but the importance of this is not stressed enough.
                                 InterfaceDetailData.cbSize = 6
+                                If IntPtr.Size = 8 Then InterfaceDetailData.cbSize = 8
 
                                 Marshal.StructureToPtr(InterfaceDetailData, pInterfaceDetailData, False)
 
@@ -1030,11 +1031,14 @@ Partial Public Class PIC_USB
                     m_USBactive += 1
                     If m_USBactive > 100 Then m_USBactive = 0
                     m_SendDataPacketPending = True
+                    ' The type is read once, so a type set by the UI during this exchange is not
+                    ' taken as acknowledged by this reply; it is sent on the next pass.
+                    Dim PacketType As UInteger = m_ComPacketTypeToSend
                     If m_BootLoaderState = True Then 'Sending bootloader packet, USB device is in bootloader state.
                         ' In bootloader state only types 15 and 1 build a packet. Type 1 sends the
                         ' caller's FlashPacket as it is, so it must already carry its own length
                         ' byte and checksum. Any other nonzero type resends the last packet built.
-                        Select Case m_ComPacketTypeToSend
+                        Select Case PacketType
                             Case 15
                                 CreateExitBootPacket()
                             Case 1
@@ -1043,7 +1047,7 @@ Partial Public Class PIC_USB
                     Else 'Sending firmware packet, USB device is in communications application state.
                         ' Types 6, 9 and any type not listed build nothing, so the previous packet
                         ' is sent again.
-                        Select Case m_ComPacketTypeToSend
+                        Select Case PacketType
                             Case 10
                                 CreateComHEF1packet()
                             Case 11
@@ -1064,7 +1068,7 @@ Partial Public Class PIC_USB
                     End If
                     ' Type 0 means idle: nothing is written or read. USBbusy, set True just above,
                     ' stays True until a nonzero type is sent.
-                    If m_ComPacketTypeToSend <> 0 Then
+                    If PacketType <> 0 Then
                         ' Byte 0 is the report ID. A reply is accepted only if its byte 1 is also
                         ' &H82.
                         Buffer(0) = 0
@@ -1110,8 +1114,8 @@ Partial Public Class PIC_USB
                                     Next
                                     ' ComPacketLastSent now equals the acknowledged type. Type 7,
                                     ' type 1 and a bootloader reply to a poll then set it to 0.
-                                    m_ComPacketLastSent = m_ComPacketTypeToSend
-                                    Select Case m_ComPacketTypeToSend
+                                    m_ComPacketLastSent = PacketType
+                                    Select Case PacketType
                                         ' A reply of 7, &HF, "B", "L" confirms bootloader entry.
                                         ' The IDs that follow are 16-bit values, low byte first:
                                         ' bytes &H34, &H12 give Revision &H1234. Sending then
@@ -1305,8 +1309,8 @@ Partial Public Class PIC_USB
         Packet(17) = m_TuTrim
 
         'R8 S8 offset
-        Packet(18) = &HFF
-        Packet(19) = &HFF
+        Packet(18) = m_r8sprocketOffset
+        Packet(19) = m_S8sprocketOffset
         Packet(20) = CalcDataPacketSum(Packet)
         'Set output packet to this packet.
         m_DataOutPacket = Packet
@@ -1601,14 +1605,17 @@ Partial Public Class PIC_USB
         Dim stretch As Integer
         temp = m_FrameShift
         ' A target of 0 sends &HFFFF. Below 8 fps, bytes 26 and 27 carry 65536 - 155 * FrameShift
-        ' / fps. For example, FrameShift 10 at 5 fps gives 65536 - 310 = 65226 (&HCA, &HFE). The
-        ' rounded term must be 1 to 65536, because a FrameShift of 0 gives 65536, whose high byte
-        ' 256 does not fit a Byte and throws. Negative targets also land in this branch.
+        ' / fps. For example, FrameShift 10 at 5 fps gives 65536 - 310 = 65226 (&HCA, &HFE). It is
+        ' capped at 65526 as from 8 fps up, so that a zero shift still fits. The rounded term
+        ' must not exceed 65536. Negative targets also land in this branch.
         If fpsTarget = 0.0 Then
             Packet(26) = &HFF
             Packet(27) = &HFF
         ElseIf (fpsTarget < 8.0) Then
             offset = 65536 - CInt((155 * temp) / fpsTarget)
+            If offset > 65526 Then
+                offset = 65526
+            End If
             Packet(26) = CType(offset Mod &H100, Byte)
             Packet(27) = CType(offset \ &H100, Byte)
         Else

@@ -174,9 +174,8 @@ Public Class SetRGBpot
             CFLed.PICUSBobj.RedOn = False
             CFLed.PICUSBobj.BlueOn = False
         End If
-        ' This loop ends only when the green peak lies strictly between 150 and 200, and m_Cancel
-        ' is not checked inside it. The user must bring the level into that range by adjusting the
-        ' lens.
+        ' This loop ends when the green peak lies strictly between 150 and 200, or on Cancel. The
+        ' user must bring the level into that range by adjusting the lens.
         Do
             laMessage.Visible = True
             ' The channel maximum is divided by PixFactor to reach an 8-bit scale, and the Single
@@ -185,7 +184,7 @@ Public Class SetRGBpot
             Set_Gpot = CFLed.Camviewer.ChanImageStatMax(2) / PixFactor
             laGreenOK.BackColor = System.Drawing.Color.Red
             Application.DoEvents()
-        Loop Until Set_Gpot > 150 And Set_Gpot < 200
+        Loop Until (Set_Gpot > 150 And Set_Gpot < 200) Or m_Cancel
         laMessage.Visible = False
         laGreenOK.BackColor = System.Drawing.Color.Green
         If m_Cancel Then Exit Sub

@@ -40,6 +40,7 @@ Public Class TensionControl
         End Get
         Set(ByVal value As Integer)
             mValue = value
+            Invalidate()
         End Set
     End Property
 

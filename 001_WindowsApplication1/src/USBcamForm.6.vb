@@ -251,6 +251,11 @@ Partial Public Class USBcamForm
             If myArray(i) = 0 Then Exit For
             If myArray(i - 1) = myArray(i) Then
                 count += 1
+                ' Compared here as well, so the run last before the zeros or the end counts.
+                If count > maxCount Then
+                    maxCount = count
+                    modeValue = myArray(i)
+                End If
             Else
                 ' Strict greater-than keeps the earlier run on a tie, which after the reverse is
                 ' the larger value.
@@ -533,7 +538,7 @@ Partial Public Class USBcamForm
                     Dim col2 As Integer = x1 - px \ 3 - 1
                     Dim colstride As Int32 = ts \ 3   'pick up one third line width of data from each third of the roi
 
-                    Dim row1 As Integer = oy - py \ 3
+                    Dim row1 As Integer = oy - py \ 6
                     Dim row2 As Integer = y1 - py \ 3 - 1
                     Dim r As Int32
 
@@ -767,7 +772,10 @@ Partial Public Class USBcamForm
         If PicCamDisplay.InvokeRequired Then
             PicCamDisplay.BeginInvoke(New PicCamImageDelegate(AddressOf SetPicCamImage), picimage)
         Else
+            ' The picture it replaces is released, since a new one comes with every frame.
+            Dim oldimage As Image = PicCamDisplay.Image
             PicCamDisplay.Image = picimage
+            If oldimage IsNot Nothing Then oldimage.Dispose()
             PicCamDisplay.Invalidate()
         End If
     End Sub

@@ -14,20 +14,22 @@ Partial Public Class USBcamForm
         Dim captureStart As DateTime
         Dim timeNow As DateTime
         ' Capture starting is tied to the first frame after startCapFlag is set. A failed
-        ' StartCapture is ignored, so logging still begins.
+        ' StartCapture is reported, and logging does not begin.
         If startCapFlag Then                                'First frame of raw data capture
             startCapFlag = False
             If SetCaptureFPS = True Then                    'This will set the raw data framerate same as camera recording rate.  Note, also halves the FPH rate
                 Try
                     AxActiveUSB1.StartCapture(CaptureFileString, 0.0, m_PlayRate)
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Capture error")
+                    Return
                 End Try
             Else
                 Try
                     AxActiveUSB1.StartCapture(CaptureFileString)
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Capture error")
+                    Return
                 End Try
             End If
             ' The log pointer is reset only when a capture starts, so each capture's log
@@ -405,6 +407,7 @@ Partial Public Class USBcamForm
                     Exit For                                    'We have it we can exit
                 End If
             Next
+            whitePointsVerify = 0
             For u As Integer = m_SearchAreaHeight \ 2 - 1 To 10 Step -1     'Just have a few dozen points to compare, so just take the first ones
                 If slicedPixelArray(u)(colSearchPoint) Then     'It is white, see is there is a column of white
                     whitePointsVerify += 1
@@ -551,8 +554,8 @@ Partial Public Class USBcamForm
                     End If
                 Next
             Next
-            For u As Integer = rowSearchPoint To 0 Step -1
-                For v As Integer = colSearchPoint - 1 To sprocketTopEdge Step -1
+            For u As Integer = rowSearchPoint To sprocketTopEdge Step -1
+                For v As Integer = colSearchPoint - 1 To 0 Step -1
                     If Not slicedPixelArray(u)(v) Then
                         If v <> colSearchPoint - 1 And v <> 0 Then
                             leftEdgesX(u) = v

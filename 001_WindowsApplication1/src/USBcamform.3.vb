@@ -209,7 +209,7 @@ Partial Public Class USBcamForm
             ' Centres the crop horizontally and keeps the start even, because dividing by 4 and
             ' doubling drops any odd remainder. With a width difference of 611 this gives 611 \ 4
             ' = 152, times 2 = 304.
-            xStart = (SensorWidth - m_CropXsize) \ 4 * 2 'must be 2x
+            xStart = ((SensorWidth - m_CropXsize) \ 4) * 2 'must be 2x
         End Set
     End Property
 
@@ -274,7 +274,8 @@ Partial Public Class USBcamForm
             ' state.
             Dim oldmode As Boolean = AxActiveUSB1.Acquire
             AxActiveUSB1.Acquire = False
-            AxActiveUSB1.Crop = False
+            AxActiveUSB1.Crop = mode
+            m_Crop = mode
             AxActiveUSB1.Acquire = oldmode
         End Set
     End Property

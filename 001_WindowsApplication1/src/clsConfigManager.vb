@@ -11,6 +11,8 @@ Public Class clsConfigManager
             Value = pstrDefault
 
             Try
+                ' Emptied first, so only this sensor's file is read, once.
+                dsConfig.Reset()
                 dsConfig.ReadXml(mstrFileName & SensorSizeName & ".xml")
                 If dsConfig.Tables.Contains(pstrSection) Then
                     Dim dtCurr As DataTable = dsConfig.Tables(pstrSection)
@@ -24,6 +26,14 @@ Public Class clsConfigManager
         Set(ByVal strValue As String)
             Dim dtCurr As DataTable
 
+            ' The value is added to this sensor's file as stored, and only that is written back. A
+            ' file that is missing or cannot be read starts empty.
+            dsConfig.Reset()
+            Try
+                dsConfig.ReadXml(mstrFileName & SensorSizeName & ".xml")
+            Catch
+                dsConfig.Reset()
+            End Try
             If Not dsConfig.Tables.Contains(pstrSection) Then
                 dsConfig.Tables.Add(pstrSection)
             End If

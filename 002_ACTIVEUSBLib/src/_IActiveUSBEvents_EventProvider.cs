@@ -1188,8 +1188,21 @@ namespace ACTIVEUSBLib
 		}
 		public void Dispose()
 		{
-			// Only suppresses finalization. Sinks stay advised, and the connection point is
-			// released only by the remove call that empties the list.
+			// Every sink still advised is unadvised and the connection point released, as the
+			// remove call that empties the list does.
+			lock(this)
+			{
+				if (m_ConnectionPoint != null)
+				{
+					foreach (_IActiveUSBEvents_SinkHelper _sh in m_aEventSinkHelpers)
+					{
+						m_ConnectionPoint.Unadvise(_sh.m_dwCookie);
+					}
+					Marshal.ReleaseComObject(m_ConnectionPoint);
+					m_ConnectionPoint = null;
+					m_aEventSinkHelpers = null;
+				}
+			}
 			GC.SuppressFinalize(this);
 		}
 	}

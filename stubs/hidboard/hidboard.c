@@ -223,6 +223,8 @@ BOOL SetupDiGetDeviceInterfaceDetail(void *set, IFACE_DATA *d, uint8_t *detail, 
     if (need < 524) need = 524; /* the caller writes a 260-byte struct into the buffer first */
     if (required) *required = need;
     if (!detail || size < need) return fail(122);
+    /* cbSize must be the structure's size in this process: 8 for 64-bit, 6 for 32-bit */
+    if (*(uint32_t *)detail != (sizeof(void *) == 8 ? 8 : 6)) return fail(1784);
     utf16(detail + 4, dev_path, sizeof dev_path);
     return ok();
 }

@@ -63,6 +63,36 @@ Public Class CameraWindowTests
         Dim log As String() = IO.File.ReadAllLines(IO.Path.Combine(dir, "seq.csv"))
         Assert.Equal("RAWtime,camTimestamp,camFrameID,SyncByte", log(1))
         Assert.True(log.Length >= recorded + 2)
+
+        ' A capture the camera cannot start is reported, and no timing log is begun for it.
+        p.OnUI(Sub()
+                   WindowsApplication1.My.MySettings.Default.LogFiles = True
+                   cam.StartCapture(IO.Path.Combine(dir, "bad.xyz"), CAPTURE_noFPS)
+               End Sub)
+        Dim box As Form = Nothing
+        Assert.True(p.Until(Function()
+                                box = Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(f) f.Text = "Capture error")
+                                Return box IsNot Nothing
+                            End Function, 10, False))
+        box.BeginInvoke(New Action(AddressOf box.Close))
+        p.OnUI(Sub()
+                   cam.StopCapture = True
+                   WindowsApplication1.My.MySettings.Default.LogFiles = logFiles
+               End Sub)
+        Assert.False(IO.File.Exists(IO.Path.Combine(dir, "bad.csv")))
+    End Sub
+
+    <Fact>
+    Public Sub TheCropSwitchCropsThePicture()
+        Dim full As Size = p.OnUI(Function() New Size(cam.AxActiveUSB1.SizeX, cam.AxActiveUSB1.SizeY))
+        p.OnUI(Sub() p.Main.cbDoCrop.Checked = True)
+        Try
+            Assert.True(p.OnUI(Function() cam.CropEnable And cam.AxActiveUSB1.Crop))
+            Assert.True(p.Until(Function() cam.AxActiveUSB1.SizeX < full.Width))
+        Finally
+            p.OnUI(Sub() p.Main.cbDoCrop.Checked = False)
+        End Try
+        Assert.Equal(full, p.OnUI(Function() New Size(cam.AxActiveUSB1.SizeX, cam.AxActiveUSB1.SizeY)))
     End Sub
 
     <Fact>
@@ -80,7 +110,11 @@ Public Class CameraWindowTests
         p.Click(p.Main.RcFocusAid)
         Try
             Assert.True(p.Until(Function() cam.PicCamDisplay.Visible AndAlso cam.PicCamDisplay.Image IsNot before))
-            Assert.Equal(New Size(456, 312), p.OnUI(Function() cam.PicCamDisplay.Image.Size))
+            Dim first As Image = p.OnUI(Function() cam.PicCamDisplay.Image)
+            Assert.Equal(New Size(456, 312), first.Size)
+            ' The next frame's picture replaces it, and the one replaced is released.
+            Assert.True(p.Until(Function() cam.PicCamDisplay.Image IsNot first))
+            Assert.Throws(Of ArgumentException)(Function() first.Width)
         Finally
             p.Click(p.Main.RcFocusAid)
         End Try

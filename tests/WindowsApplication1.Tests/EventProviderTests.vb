@@ -54,5 +54,12 @@ Public Class EventProviderTests
         ' The last remove releases the connection point as a COM object, which a managed one is not.
         Assert.Throws(Of ArgumentException)(Sub() provider.remove_Timeout(onTimeout))
         Assert.Empty(cp.Sinks)
+
+        ' Disposing the provider unadvises the sinks still advised and releases the connection point.
+        Dim other As New _IActiveUSBEvents_EventProvider(cp)
+        other.add_FrameAcquired(onFrame)
+        other.add_Timeout(onTimeout)
+        Assert.Throws(Of ArgumentException)(Sub() other.Dispose())
+        Assert.Empty(cp.Sinks)
     End Sub
 End Class

@@ -49,15 +49,24 @@ Public Class MainWindowTests
     Public Sub PlayThenStopRunsAndStopsTheCapstanAndReelsOnTheBoard()
         ' RAM poll bytes 6-7 and 8-9 are the supply and take-up reel values, byte 12 bit &H80 the capstan.
         p.Click(m.ObFwdPlay)
+        Dim playPWM As Integer = 0
+        Dim stopping As Stopwatch = Nothing
         Try
             Dim poll As Byte() = p.LastPoll()
             Assert.Equal(&H80, poll(12) And &HA0)
             Assert.True(poll(6) + poll(7) * 256 > 0 And poll(8) + poll(9) * 256 > 0)
+            ' Once the reels are tensioned the capstan runs at the play speed.
+            Assert.True(p.Until(Function() m.PICUSBobj.SetPWM > 6881, 20))
+            playPWM = m.PICUSBobj.SetPWM
         Finally
+            stopping = Stopwatch.StartNew()
             p.Click(m.ObStop)
+            stopping.Stop()
         End Try
         Dim stopped As Byte() = p.LastPoll()
         Assert.Equal({0, 0}, {stopped(12) And &H80, stopped(6) + stopped(7) + stopped(8) + stopped(9)})
+        ' The reels wait while the capstan ramps down from the play speed, then hold for 200 ms.
+        Assert.True(stopping.ElapsedMilliseconds >= Int(playPWM * 0.009663899) + 200, stopping.ElapsedMilliseconds.ToString)
     End Sub
 
     <Fact>
@@ -185,6 +194,19 @@ Public Class MainWindowTests
         Assert.Equal(New Point(0, 0), p.OnUI(Function() m.Panel4.Location))
         p.Raise(m.Label18, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 10, 5, 0))
         p.OnUI(Sub() m.Panel4.Location = home)
+    End Sub
+
+    <Fact>
+    Public Sub CancelEndsTheAutomaticWhiteLevelsWhileTheGreenPeakIsOutOfRange()
+        p.OnUI(Sub() m.ToolStripButton4.PerformClick())
+        Dim rgb As SetRGBpot = p.OnUI(Function() WindowsApplication1.My.MyProject.Forms.SetRGBpot)
+        p.OnUI(Sub() rgb.cbLEDv2.Checked = True)
+        Dim auto As IAsyncResult = m.BeginInvoke(New Action(AddressOf rgb.buAutoGreen.PerformClick))
+        ' The message asks for the green peak to be brought between 150 and 200.
+        Assert.True(p.Until(Function() rgb.laMessage.Visible, 40))
+        p.OnUI(Sub() rgb.Button1.PerformClick())
+        Assert.True(auto.AsyncWaitHandle.WaitOne(5000))
+        m.EndInvoke(auto)
     End Sub
 
     <Fact>

@@ -315,7 +315,7 @@ Public Class SetRGBpot
                 Else
                     m_Bluepotplus -= decrement
                 End If
-                laManBpot.Text = m_Bluepot.ToString
+                laManBpot.Text = m_Bluepotplus.ToString
                 CFLed.PICUSBobj.I2CPotAddr = &H10       'SetBpot
                 CFLed.PICUSBobj.I2CPotData = m_Bluepotplus
                 SyncWithComms()

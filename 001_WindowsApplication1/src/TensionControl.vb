@@ -175,11 +175,15 @@ Public Class TensionControl
 
             g.FillPath(LnGrBr2, path2)
 
+            PnWedge_path.Dispose()
+
             LnGrBr.Dispose()
 
             LnGrBr2.Dispose()
 
         End If
+        path.Dispose()
+        path2.Dispose()
 
         'draw the pointer position
         Dim lPixelsPerInionTee As Single = mWidth / mValueMax

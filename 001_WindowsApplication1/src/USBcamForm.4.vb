@@ -505,7 +505,7 @@ Partial Public Class USBcamForm
             Try
                 AxActiveUSB1.SaveImage(value)
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
         End Set
 
@@ -947,6 +947,7 @@ Partial Public Class USBcamForm
                 AxActiveUSB1.SaveSettings(settingsfilename)
 
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
         End Set
     End Property

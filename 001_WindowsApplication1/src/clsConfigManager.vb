@@ -16,11 +16,13 @@ Public Class clsConfigManager
                 dsConfig.ReadXml(mstrFileName & SensorSizeName & ".xml")
                 If dsConfig.Tables.Contains(pstrSection) Then
                     Dim dtCurr As DataTable = dsConfig.Tables(pstrSection)
-                    If dtCurr.Columns.Contains(pstrKey) Then Value = CStr(dtCurr.Rows(0).Item(pstrKey))
+                    If dtCurr.Columns.Contains(pstrKey) AndAlso Not IsDBNull(dtCurr.Rows(0).Item(pstrKey)) Then Value = CStr(dtCurr.Rows(0).Item(pstrKey))
                 End If
 
-            Catch
+            Catch ex As IO.IOException
                 MsgBox("No previous Format settings found for this camera." & vbLf & "New Default values will be created")
+            Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
         End Get
         Set(ByVal strValue As String)

@@ -55,11 +55,11 @@ Partial Public Class USBcamForm
         Dim xDirection As Double = 0
         Dim yDirection As Double = 0
         Dim rSq As Int32 = m_FocusThreshold * m_FocusThreshold
-        Dim xDist2 As Double = 0
-        Dim yDist2 As Double = 0
+        Dim magSq1 As Double = 0
+        Dim magSq2 As Double = 0
 
 
-        Dim pixDistSq As Double
+        Dim magSq0 As Double
         Dim xStep As Integer = 2
         Dim yStep As Integer = 8
 
@@ -75,7 +75,7 @@ Partial Public Class USBcamForm
                 ' column minus left column.
                 xGradient = (CDbl(pixbuf(p1Index)) + pixbuf(p2Index) * 2 + pixbuf(p3Index) - pixbuf(p7Index) - pixbuf(p8Index) * 2 - pixbuf(p9Index))
                 yGradient = (CDbl(pixbuf(p3Index)) + pixbuf(p6Index) * 2 + pixbuf(p9Index) - pixbuf(p1Index) - pixbuf(p4Index) * 2 - pixbuf(p7Index))
-                pixDistSq = CDbl(xGradient * xGradient) + CDbl(yGradient * yGradient)
+                magSq0 = xGradient * xGradient + yGradient * yGradient
 
                 p1Index += 1
                 p2Index += 1
@@ -92,7 +92,7 @@ Partial Public Class USBcamForm
                 xDirection = (CDbl(pixbuf(p1Index)) + pixbuf(p2Index) * 2 + pixbuf(p3Index) - pixbuf(p7Index) - pixbuf(p8Index) * 2 - pixbuf(p9Index))
                 yDirection = (CDbl(pixbuf(p3Index)) + pixbuf(p6Index) * 2 + pixbuf(p9Index) - pixbuf(p1Index) - pixbuf(p4Index) * 2 - pixbuf(p7Index))
 
-                xDist2 = CDbl(xDirection * xDirection) + CDbl(yDirection * yDirection)
+                magSq1 = xDirection * xDirection + yDirection * yDirection
 
                 p1Index += 1
                 p2Index += 1
@@ -109,12 +109,12 @@ Partial Public Class USBcamForm
                 xGradient = (CDbl(pixbuf(p1Index)) + pixbuf(p2Index) * 2 + pixbuf(p3Index) - pixbuf(p7Index) - pixbuf(p8Index) * 2 - pixbuf(p9Index))
                 yGradient = (CDbl(pixbuf(p3Index)) + pixbuf(p6Index) * 2 + pixbuf(p9Index) - pixbuf(p1Index) - pixbuf(p4Index) * 2 - pixbuf(p7Index))
 
-                yDist2 = CDbl(xGradient * xGradient) + CDbl(yGradient * yGradient)
+                magSq2 = xGradient * xGradient + yGradient * yGradient
 
                 ' Magnitudes are compared squared against the squared threshold, e.g. threshold 40
                 ' gives 1600. Each axis sums to at most 1020, so a squared magnitude stays below
                 ' 2,100,000.
-                If pixDistSq > rSq Or xDist2 > rSq Or yDist2 > rSq Then
+                If magSq0 > rSq Or magSq1 > rSq Or magSq2 > rSq Then
                     ' An edge sets bytes 1 and 2 to 255 and leaves byte 0 at zero. In
                     ' Format32bppArgb memory order (blue, green, red, alpha) that shows as yellow.
                     buffer(pOutIndex - 1) = (CByte(255))
@@ -175,7 +175,7 @@ Partial Public Class USBcamForm
         image_width = PicCamDisplay.Width
         image_height = PicCamDisplay.Height
         widthInPixels = image_width
-        stride = CInt(widthInPixels) * 4
+        stride = widthInPixels * 4
         length = stride * image_height
         Buffer = New Byte(length - 1) {}
 
@@ -190,9 +190,9 @@ Partial Public Class USBcamForm
                 i11 = i10 + 4
 
                 'retain image
-                red = pixBuf(i00)
+                blue = pixBuf(i00)
                 green = pixBuf(i00 + 1)
-                blue = pixBuf(i00 + 2)
+                red = pixBuf(i00 + 2)
 
                 'R0 = Sqrt((R00 - R11) ^ 2 + (R01 - R10) ^ 2)
                 grad1 = CDbl(pixBuf(i00)) - pixBuf(i11)
@@ -204,9 +204,9 @@ Partial Public Class USBcamForm
                 grad3 = CDbl(pixBuf(i00 + 2)) - pixBuf(i11 + 2)
                 grad30 = CDbl(pixBuf(i01 + 2)) - pixBuf(i10 + 2)
 
-                Dim edgeR As Double = grad1 * grad1 + grad10 * grad10
+                Dim edgeB As Double = grad1 * grad1 + grad10 * grad10
                 Dim edgeG As Double = grad2 * grad2 + grad20 * grad20
-                Dim edgeB As Double = grad3 * grad3 + grad30 * grad30
+                Dim edgeR As Double = grad3 * grad3 + grad30 * grad30
 
                 ' Worked example: with threshold 30, a channel whose diagonal differences are 20
                 ' and 25 gives 400 + 625 = 1025. That is over 900, so the pixel is marked.
@@ -217,9 +217,9 @@ Partial Public Class USBcamForm
                     Buffer(i00 + 2) = 255
                     edgeBlobs += 1
                 Else
-                    Buffer(i00) = red
+                    Buffer(i00) = blue
                     Buffer(i00 + 1) = green
-                    Buffer(i00 + 2) = blue
+                    Buffer(i00 + 2) = red
                 End If
 
                 Buffer(i00 + 3) = 255
@@ -287,7 +287,7 @@ Partial Public Class USBcamForm
     ''' The border is taken as half the width lost to the frame. Width 816 with client width 800
     ''' gives bw 8. Height 639 with client height 600 then gives a title bar of 39 - 16 = 23.
     ''' </summary>
-    Private Sub ADCform_ResizeEnd(sender As Object, e As EventArgs) Handles Me.ResizeEnd
+    Private Sub USBcamForm_ResizeEnd(sender As Object, e As EventArgs) Handles Me.ResizeEnd
         'use new size of form to adjust the aforge camera view
         'find border width of the window
         Dim bw As Integer = (Me.Width - Me.ClientSize.Width) / 2

@@ -574,7 +574,7 @@ Partial Public Class USBcamForm
     Private Sub USBcamForm_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
         RaiseEvent Cam_KeyPress(e.KeyChar)
     End Sub
-    Private Sub AUSBform_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub USBcamForm_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         Dim monitorwidth As Integer = SystemInformation.VirtualScreen.Width
         Dim monitorheight As Integer = SystemInformation.VirtualScreen.Height
@@ -653,13 +653,13 @@ Partial Public Class USBcamForm
         AxActiveUSB1.Display = m_Display
     End Sub
 
-    Private Sub AUSBform_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub USBcamForm_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing is always cancelled, so the form and its camera control stay alive.
         e.Cancel = True ' Camera will not close when its FOrm is closing, keeping the graph in the Filter Monitor 
     End Sub
 
 
-    Private Sub Mag0125_Click(sender As Object, e As EventArgs) Handles Mag0120.Click
+    Private Sub Mag0120_Click(sender As Object, e As EventArgs) Handles Mag0120.Click
         MagBut(0.125)
     End Sub
 

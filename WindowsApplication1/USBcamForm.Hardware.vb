@@ -20,8 +20,7 @@ Partial Public Class USBcamForm
             ' (1-based) of the mode name.
             If BayerCamera Then
                 Try
-                    Dim modeindex As Integer : modeindex = AxActiveUSB1.Format
-                    Dim mode As String : mode = Mid$(ModeList(modeindex), 6, 2)
+                    Dim mode As String : mode = Mid$(ModeList(AxActiveUSB1.Format), 6, 2)
                     Select Case mode
                         Case "GB"
                             rtnval = 0
@@ -70,8 +69,7 @@ Partial Public Class USBcamForm
     End Property
     Public Property SwapBytes As Boolean
         Get
-            Dim swbyts As Boolean : swbyts = False
-            Return swbyts
+            Return False
         End Get
         Set(value As Boolean)
 
@@ -230,11 +228,11 @@ Partial Public Class USBcamForm
                 ' Reading bin 255 throws when the control returns fewer than 256 bins. The Catch
                 ' then substitutes a zero array of 257 entries and reports maximum 255 and a 255
                 ' count of 0.
-                m_Red255pixels = CInt(m_RedHisto(255))
+                m_Red255pixels = m_RedHisto(255)
                 ' Scans down from bin 255 for the highest non-empty bin. If every bin is zero,
                 ' tmpmax stays 0.
                 For i = 255 To 0 Step -1
-                    If CInt(m_RedHisto(i)) > 0 Then
+                    If m_RedHisto(i) > 0 Then
                         tmpmax = i
                         Exit For
                     End If
@@ -268,9 +266,9 @@ Partial Public Class USBcamForm
             Dim tmpmax As Integer
             Try
                 m_GreenHisto = CType(AxActiveUSB1.GetHistogram(2, m_HistoBins, m_HistoSteps), Integer())
-                m_Green255pixels = CInt(m_GreenHisto(255))
+                m_Green255pixels = m_GreenHisto(255)
                 For i = 255 To 0 Step -1
-                    If CInt(m_GreenHisto(i)) > 0 Then
+                    If m_GreenHisto(i) > 0 Then
                         tmpmax = i
                         Exit For
                     End If
@@ -299,9 +297,9 @@ Partial Public Class USBcamForm
             Dim tmpmax As Integer
             Try
                 m_BlueHisto = CType(AxActiveUSB1.GetHistogram(3, m_HistoBins, m_HistoSteps), Integer())
-                m_Blue255pixels = CInt(m_BlueHisto(255))
+                m_Blue255pixels = m_BlueHisto(255)
                 For i = 255 To 0 Step -1
-                    If CInt(m_BlueHisto(i)) > 0 Then
+                    If m_BlueHisto(i) > 0 Then
                         tmpmax = i
                         Exit For
                     End If
@@ -330,11 +328,11 @@ Partial Public Class USBcamForm
         Get
             Try
                 m_LumaHisto = CType(AxActiveUSB1.GetHistogram(0, m_HistoBins, m_HistoSteps), Integer())
-                m_Luma255pixels = CInt(m_LumaHisto(255))
+                m_Luma255pixels = m_LumaHisto(255)
                 ' Unlike the colour getters, an all-zero histogram leaves m_MaxLuma at its
                 ' previous value. No averaging is applied to luma.
                 For i = 255 To 0 Step -1
-                    If CInt(m_LumaHisto(i)) > 0 Then
+                    If m_LumaHisto(i) > 0 Then
                         m_MaxLuma = i
                         Exit For
                     End If
@@ -429,7 +427,7 @@ Partial Public Class USBcamForm
                 ' Returns element 5 of the statistics array. Any failure returns 0, including an
                 ' array shorter than six.
                 valstat = CType(AxActiveUSB1.GetImageStat(chan, CType(2, Short)), Single())
-                Return CType(valstat(5), Single)
+                Return valstat(5)
             Catch ex As Exception
                 Return 0
             End Try
@@ -443,7 +441,7 @@ Partial Public Class USBcamForm
             Try
                 ' Element 0 of the array is returned as the mean; 0 is returned on failure.
                 valstat = CType(AxActiveUSB1.GetImageStat(chan), Single())
-                Return CType(valstat(0), Single)
+                Return valstat(0)
             Catch ex As Exception
                 Return 0
             End Try

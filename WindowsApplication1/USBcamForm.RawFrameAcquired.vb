@@ -421,9 +421,9 @@ Partial Public Class USBcamForm
             Next
             ' This is half the hole height, not a position. Adding sprocketTop gives the
             ' midpoint row. When it is not positive, the middle of the search area is kept.
-            Dim sprocketCenter As Integer = (sprocketBottom - sprocketTop) \ 2
-            If sprocketCenter > 0 Then
-                rowSearchPoint = sprocketCenter + sprocketTop
+            Dim halfHoleHeight As Integer = (sprocketBottom - sprocketTop) \ 2
+            If halfHoleHeight > 0 Then
+                rowSearchPoint = halfHoleHeight + sprocketTop
             End If
             ' These arrays are indexed by row or column and start at 0. Entries where no edge
             ' was recorded stay 0, and a Mode result of 0 is treated as not found. As a
@@ -662,8 +662,8 @@ Partial Public Class USBcamForm
             If m_SprocketSearchAreaSet Then         'Rather than calculate the crop area based on the sprocket hole, just move the fixed window to the sprocket hole
                 xStart = 0
                 yStart = 0
-                Dim startFullxPos As Integer = 1920
-                If pictorVersion = "pro" Then startFullxPos = 2728
+                Dim fullCropXsize As Integer = 1920
+                If pictorVersion = "pro" Then fullCropXsize = 2728
                 If (S8_R8) Then
                     yStart = (SensorHeight - m_CropYsize) \ 2 'S8 and R8 need to be centered
                 End If
@@ -674,7 +674,7 @@ Partial Public Class USBcamForm
                         ' and the change is tried again on the next frame.
                         AxActiveUSB1.Acquire = False
                         AxActiveUSB1.Crop = False
-                        AxActiveUSB1.SetCropArea(startFullxPos, m_CropYsize, xStart, yStart)
+                        AxActiveUSB1.SetCropArea(fullCropXsize, m_CropYsize, xStart, yStart)
                         AxActiveUSB1.Crop = True
                         changeCropX = False
                         AxActiveUSB1.Acquire = True

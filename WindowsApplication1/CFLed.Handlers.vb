@@ -105,7 +105,7 @@ Partial Public Class CFLed
     End Sub
 
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buCMprofile1.Click
+    Private Sub buCMprofile1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buCMprofile1.Click
         ' Profile 1 differs from reset only in the red and blue phase values.
         CmControl1.RedLev = 100
         CmControl1.RedPhse = 12
@@ -115,7 +115,7 @@ Partial Public Class CFLed
         CmControl1.BluPhse = -10
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buCMreset.Click
+    Private Sub buCMreset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buCMreset.Click
         CmControl1.RedLev = 100
         CmControl1.RedPhse = 0
         CmControl1.GrnLev = 100
@@ -124,7 +124,7 @@ Partial Public Class CFLed
         CmControl1.BluPhse = 0
     End Sub
 
-    Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click, BuSaveMenu.Click
+    Private Sub ToolStripButton7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click, BuSaveMenu.Click
         ' Camviewer is taken off TopMost so the modal dialog cannot sit hidden behind it. The
         ' saved state is put back afterwards.
         Dim savetm As Boolean = Camviewer.TopMost
@@ -652,7 +652,7 @@ Partial Public Class CFLed
         Exit Sub
     End Sub
 
-    Private Sub RcPreview_OptionSwitch(ByVal sender As Object, ByVal e As System.EventArgs) Handles RcPreview.Click
+    Private Sub RcPreview_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RcPreview.Click
         If RcPreview.KnobColour = Color.Gray Then
             PreviewOn()
         Else

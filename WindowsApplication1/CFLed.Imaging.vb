@@ -163,7 +163,7 @@ Partial Public Class CFLed
         ' The label text is the capture-state test, so the menu does nothing while capturing.
         ' Changing the button text breaks this check.
         If ObRecord.LabelText = "START CAPTURE" Then
-            Dim f As Boolean = Camviewer.TopMost
+            Dim savetm As Boolean = Camviewer.TopMost
             ' TopMost is cleared so the modal dialog is not hidden behind the camera window. The
             ' saved value is restored afterwards on both paths.
             Camviewer.TopMost = False
@@ -176,21 +176,21 @@ Partial Public Class CFLed
             Else
                 MsgBox("Film must be loaded and running in order to set sprocket search area", MsgBoxStyle.OkOnly, "Film not running")
             End If
-            Camviewer.TopMost = f
+            Camviewer.TopMost = savetm
         End If
     End Sub
 
     ''' <summary>
-    ''' This handles MouseUp although named MouseClick. Each release flips the stored setting and
+    ''' This handles MouseUp. Each release flips the stored setting and
     ''' the button mirrors it.
     ''' </summary>
-    Private Sub obStabVertical_MouseClick(sender As Object, e As MouseEventArgs) Handles obStabVertical.MouseUp
+    Private Sub obStabVertical_MouseUp(sender As Object, e As MouseEventArgs) Handles obStabVertical.MouseUp
         My.Settings.VerticalStab = Not My.Settings.VerticalStab
         obStabVertical.ShowSelectedState = My.Settings.VerticalStab
         obStabVertical.Invalidate()
     End Sub
 
-    Private Sub obStabHorizontal_MouseClick(sender As Object, e As MouseEventArgs) Handles obStabHorizontal.MouseUp
+    Private Sub obStabHorizontal_MouseUp(sender As Object, e As MouseEventArgs) Handles obStabHorizontal.MouseUp
         My.Settings.HorizontalStab = Not My.Settings.HorizontalStab
         obStabHorizontal.ShowSelectedState = My.Settings.HorizontalStab
         obStabHorizontal.Invalidate()
@@ -224,9 +224,9 @@ Partial Public Class CFLed
         Loop Until PICUSBobj.USBbusy
         Do
         Loop While PICUSBobj.USBbusy
-        ' 11 is the value of COM_WRITE_HEF2. The offsets and pot values must be assigned before
-        ' this line so the write packet carries them.
-        PICUSBobj.ComPacketTypeToSend = 11
+        ' The offsets and pot values must be assigned before this line so the write packet
+        ' carries them.
+        PICUSBobj.ComPacketTypeToSend = COM_WRITE_HEF2
     End Sub
 
     Private Sub TsStatuslabelInfoButton_Click(sender As Object, e As EventArgs) Handles TsStatuslabelInfoButton.Click

@@ -158,16 +158,16 @@ Public Class CFLedRegisters
 
                     Case PAUSED_TENSION_PENDING
                         ' Each Check*Tension call clears mTensionPending only when its reel is
-                        ' inside the 2% band, so the flag is set again before each call. Complete
+                        ' inside the 2% band, so the flag is set again before each call. supplyPending
                         ' holds the supply result, and the state advances only when both reels
                         ' were in band on the same pass. While pending, the step size is 16
                         ' instead of 4.
                         mTensionPending = True
                         CheckSupTension()
-                        Dim Complete As Boolean = mTensionPending
+                        Dim supplyPending As Boolean = mTensionPending
                         mTensionPending = True
                         CheckTakTension()
-                        If Not mTensionPending And Not Complete Then
+                        If Not mTensionPending And Not supplyPending Then
                             m_TransportState = PAUSED
                         End If
 
@@ -177,10 +177,10 @@ Public Class CFLedRegisters
                     Case FWDPLAY_TENSION_PENDING
                         mTensionPending = True
                         CheckSupTension()
-                        Dim Complete As Boolean = mTensionPending
+                        Dim supplyPending As Boolean = mTensionPending
                         mTensionPending = True
                         CheckTakTension()
-                        If Not mTensionPending And Not Complete Then
+                        If Not mTensionPending And Not supplyPending Then
                             CFLed.PICUSBobj.CapstanDirectionFWD = True
                             CFLed.PICUSBobj.SetPWM = GetPlaySpeed(m_RequestedFPS)
                             m_TransportState = FWDPLAY
@@ -190,10 +190,10 @@ Public Class CFLedRegisters
                     Case REVPLAY_TENSION_PENDING
                         mTensionPending = True
                         CheckSupTension()
-                        Dim Complete As Boolean = mTensionPending
+                        Dim supplyPending As Boolean = mTensionPending
                         mTensionPending = True
                         CheckTakTension()
-                        If Not mTensionPending And Not Complete Then
+                        If Not mTensionPending And Not supplyPending Then
                             CFLed.PICUSBobj.CapstanDirectionFWD = False
                             CFLed.PICUSBobj.SetPWM = GetPlaySpeed(m_RequestedFPS)
                             m_TransportState = REVPLAY
@@ -362,10 +362,10 @@ Public Class CFLedRegisters
     ''' Camviewer loses TopMost so the box cannot open behind it, and the old value is restored
     ''' afterwards. The first argument is the message text and the second the caption.
     ''' </summary>
-    Private Sub ShowMsg(title As String, msg As String)
+    Private Sub ShowMsg(msg As String, caption As String)
         Dim top As Boolean = CFLed.Camviewer.TopMost
         CFLed.Camviewer.TopMost = False
-        MsgBox(title, , msg)
+        MsgBox(msg, , caption)
         CFLed.Camviewer.TopMost = top
     End Sub
 
@@ -429,7 +429,7 @@ Public Class CFLedRegisters
                 MotorStatePhase = 0
             End If
         ElseIf currentTorque > required + CInt(required * 0.02) Then
-            If CFLed.PICUSBobj.SupplyReelValue > 126 + STEP_SIZE \ 4 Then
+            If CFLed.PICUSBobj.SupplyReelValue > REEL_MIN_ON + STEP_SIZE \ 4 Then
                 CFLed.PICUSBobj.SupplyReelValue -= STEP_SIZE \ 4
                 MotorUpdateFlags = 2
                 MotorStatePhase = 0
@@ -487,7 +487,7 @@ Public Class CFLedRegisters
                 MotorStatePhase = 0
             End If
         ElseIf currentTorque > required + CInt(required * 0.02) Then
-            If CFLed.PICUSBobj.TakeUpReelValue >= 126 + STEP_SIZE \ 4 Then
+            If CFLed.PICUSBobj.TakeUpReelValue >= REEL_MIN_ON + STEP_SIZE \ 4 Then
                 CFLed.PICUSBobj.TakeUpReelValue -= STEP_SIZE \ 4
                 MotorUpdateFlags = 2
                 MotorStatePhase = 0
@@ -571,7 +571,7 @@ Public Class CFLedRegisters
     ''' </summary>
     Public Sub SetCapstanLock(LockState As Boolean)
         If LockState Then
-            CFLed.PICUSBobj.SetPWM = 6881
+            CFLed.PICUSBobj.SetPWM = MIN_PWM
             CFLed.PICUSBobj.CapstanStartStop = True
         Else
             CFLed.PICUSBobj.CapstanStartStop = False
@@ -602,8 +602,8 @@ Public Class CFLedRegisters
     Public Sub SetReelsToNoSlack()
         CFLed.PICUSBobj.SupplyReelDirectionCW = False
         CFLed.PICUSBobj.TakeupReelDirectionCW = True
-        CFLed.PICUSBobj.SupplyReelValue = 126
-        CFLed.PICUSBobj.TakeUpReelValue = 126
+        CFLed.PICUSBobj.SupplyReelValue = REEL_MIN_ON
+        CFLed.PICUSBobj.TakeUpReelValue = REEL_MIN_ON
         CFLed.PICUSBobj.MotorUpdateFlags = 2
         MotorStatePhase = 0
     End Sub

@@ -181,8 +181,7 @@ Public Class AudioCorrector
         Try
             ' FPS, film format and playback offset are read only at this moment. Changing them
             ' while playing has no effect until the next start().
-            Dim ret As Boolean = start(m_FPS, Format8, m_offsetPlayback)
-            If ret = True Then
+            If start(m_FPS, Format8, m_offsetPlayback) = True Then
                 m_Ret = 0
             Else
                 m_Ret = -1
@@ -196,8 +195,7 @@ Public Class AudioCorrector
 
     Public Function StopCorrector() As Integer
         Try
-            Dim ret As Boolean = [stop]()
-            If ret = True Then
+            If [stop]() = True Then
                 m_Ret = 0
             Else
                 m_Ret = -1
@@ -211,8 +209,7 @@ Public Class AudioCorrector
 
     Public Function StartAudioRecord() As Integer
         Try
-            Dim ret As Boolean = startRecord(m_Directory)
-            If ret = True Then
+            If startRecord(m_Directory) = True Then
                 m_Ret = 0
             Else
                 m_Ret = -1
@@ -226,8 +223,7 @@ Public Class AudioCorrector
 
     Public Function StopAudioRecord() As Integer
         Try
-            Dim ret As Boolean = stopRecord()
-            If ret = True Then
+            If stopRecord() = True Then
                 m_Ret = 0
             Else
                 m_Ret = -1
@@ -241,8 +237,7 @@ Public Class AudioCorrector
 
     Public Function SetChanLayout(layout As Byte) As Integer
         Try
-            Dim ret As Boolean = setChannelsLayout(layout)
-            If ret = True Then
+            If setChannelsLayout(layout) = True Then
                 m_Ret = 0
             Else
                 m_Ret = -1
@@ -256,8 +251,7 @@ Public Class AudioCorrector
 
     Public Function SetInputLevel(inLevL As Integer, inLevR As Integer) As Integer
         Try
-            Dim ret As Boolean = setLineLevel(inLevL, inLevR)
-            If ret = True Then
+            If setLineLevel(inLevL, inLevR) = True Then
                 m_Ret = 0
             Else
                 m_Ret = -1
@@ -271,8 +265,7 @@ Public Class AudioCorrector
 
     Public Function SetInputLevelLeft(inLevL As Integer) As Integer
         Try
-            Dim ret As Boolean = setLineLevelLeft(inLevL)
-            If ret = True Then
+            If setLineLevelLeft(inLevL) = True Then
                 m_Ret = 0
             Else
                 m_Ret = -1
@@ -286,8 +279,7 @@ Public Class AudioCorrector
 
     Public Function SetInputLevelRight(inLevR As Integer) As Integer
         Try
-            Dim ret As Boolean = setLineLevelRight(inLevR)
-            If ret = True Then
+            If setLineLevelRight(inLevR) = True Then
                 m_Ret = 0
             Else
                 m_Ret = -1

@@ -17,8 +17,7 @@ Public Class FrameFormat
     Private m_OverScanHeight As Integer
     Private m_SensorName As String
     ''' <summary>
-    ''' Twenty formats by six fields. The columns follow NOMWID..VOVRSCN, although the code indexes
-    ''' them by literal 0-5.
+    ''' Twenty formats by six fields. The columns follow NOMWID..VOVRSCN.
     ''' </summary>
     Private m_Format(19, 5) As Integer
     ''' <summary>
@@ -130,14 +129,14 @@ Public Class FrameFormat
             For j As Integer = 0 To 19
                 ' Option Strict Off converts the stored string to Integer. An empty or non-numeric
                 ' entry throws, and the Catch below rebuilds the whole set.
-                m_Format(j, 0) = reader(m_SensorName, "Format_" + j.ToString, "NomWidth", "")
+                m_Format(j, NOMWID) = reader(m_SensorName, "Format_" + j.ToString, "NomWidth", "")
                 ' The height key is "MomHeight" in every read and write; changing it in one place
                 ' loses stored heights.
-                m_Format(j, 1) = reader(m_SensorName, "Format_" + j.ToString, "MomHeight", "")
-                m_Format(j, 2) = reader(m_SensorName, "Format_" + j.ToString, "HorizOffset", "")
-                m_Format(j, 3) = reader(m_SensorName, "Format_" + j.ToString, "VertOffset", "")
-                m_Format(j, 4) = reader(m_SensorName, "Format_" + j.ToString, "HorizOverscan", "")
-                m_Format(j, 5) = reader(m_SensorName, "Format_" + j.ToString, "VertOverscan", "")
+                m_Format(j, NOMHGHT) = reader(m_SensorName, "Format_" + j.ToString, "MomHeight", "")
+                m_Format(j, HOFFSET) = reader(m_SensorName, "Format_" + j.ToString, "HorizOffset", "")
+                m_Format(j, VOFFSET) = reader(m_SensorName, "Format_" + j.ToString, "VertOffset", "")
+                m_Format(j, HOVRSCN) = reader(m_SensorName, "Format_" + j.ToString, "HorizOverscan", "")
+                m_Format(j, VOVRSCN) = reader(m_SensorName, "Format_" + j.ToString, "VertOverscan", "")
             Next
             'Load the custom names
             For j As Integer = 0 To 7
@@ -160,12 +159,12 @@ Public Class FrameFormat
             CreateAllSensorFormatDataSet(m_SensorName)
             Dim reader2 As New clsConfigManager
             For j As Integer = 0 To 19
-                m_Format(j, 0) = reader2(m_SensorName, "Format_" + j.ToString, "NomWidth", "")
-                m_Format(j, 1) = reader2(m_SensorName, "Format_" + j.ToString, "MomHeight", "")
-                m_Format(j, 2) = reader2(m_SensorName, "Format_" + j.ToString, "HorizOffset", "")
-                m_Format(j, 3) = reader2(m_SensorName, "Format_" + j.ToString, "VertOffset", "")
-                m_Format(j, 4) = reader2(m_SensorName, "Format_" + j.ToString, "HorizOverscan", "")
-                m_Format(j, 5) = reader2(m_SensorName, "Format_" + j.ToString, "VertOverscan", "")
+                m_Format(j, NOMWID) = reader2(m_SensorName, "Format_" + j.ToString, "NomWidth", "")
+                m_Format(j, NOMHGHT) = reader2(m_SensorName, "Format_" + j.ToString, "MomHeight", "")
+                m_Format(j, HOFFSET) = reader2(m_SensorName, "Format_" + j.ToString, "HorizOffset", "")
+                m_Format(j, VOFFSET) = reader2(m_SensorName, "Format_" + j.ToString, "VertOffset", "")
+                m_Format(j, HOVRSCN) = reader2(m_SensorName, "Format_" + j.ToString, "HorizOverscan", "")
+                m_Format(j, VOVRSCN) = reader2(m_SensorName, "Format_" + j.ToString, "VertOverscan", "")
             Next
             'Load the custom names
             For j As Integer = 0 To 7
@@ -260,19 +259,19 @@ Public Class FrameFormat
         NudCustWidth.Maximum = m_MaxWidth
         NudCustHeight.Maximum = m_MaxHeight
         '####Ensure minimum values are above  minimums, indicates initialisation state.####
-        If m_Format(m_Selection, 0) < NudCustWidth.Minimum Then m_Format(m_Selection, 0) = NudCustWidth.Minimum
-        If m_Format(m_Selection, 1) < NudCustHeight.Minimum Then m_Format(m_Selection, 1) = NudCustHeight.Minimum
+        If m_Format(m_Selection, NOMWID) < NudCustWidth.Minimum Then m_Format(m_Selection, NOMWID) = NudCustWidth.Minimum
+        If m_Format(m_Selection, NOMHGHT) < NudCustHeight.Minimum Then m_Format(m_Selection, NOMHGHT) = NudCustHeight.Minimum
         ' With AllowEvents true, setting a Value that differs from the control's current value
         ' raises ValueChanged and re-enters the handlers. Values equal to the table entry raise
         ' nothing.
-        NudCustWidth.Value = m_Format(m_Selection, 0)
-        NudCustHeight.Value = m_Format(m_Selection, 1)
+        NudCustWidth.Value = m_Format(m_Selection, NOMWID)
+        NudCustHeight.Value = m_Format(m_Selection, NOMHGHT)
         NudHorizOffset.Maximum = m_MaxWidth
         NudVertOffset.Maximum = m_MaxHeight
-        NudHorizOffset.Value = m_Format(m_Selection, 2)
-        NudVertOffset.Value = m_Format(m_Selection, 3)
-        NudWidthOverScan.Value = m_Format(m_Selection, 4)
-        NudHeightOverScan.Value = m_Format(m_Selection, 5)
+        NudHorizOffset.Value = m_Format(m_Selection, HOFFSET)
+        NudVertOffset.Value = m_Format(m_Selection, VOFFSET)
+        NudWidthOverScan.Value = m_Format(m_Selection, HOVRSCN)
+        NudHeightOverScan.Value = m_Format(m_Selection, VOVRSCN)
 
         ' Formats 0-11 have a fixed nominal size, and only overscan can change. Custom formats
         ' 12-19 edit width and height, and their overscan controls are disabled.
@@ -321,13 +320,13 @@ Public Class FrameFormat
         ' Capture width is the nominal width plus overscan on both sides, rounded down to the
         ' sensor width step. Example: 1440 + 2*30 = 1500, and with step 8 this becomes 1496. All
         ' step values must be positive, because Mod by 0 throws.
-        Dim wid As Integer = m_Format(m_Selection, 0) + (2 * m_Format(m_Selection, 4))
+        Dim wid As Integer = m_Format(m_Selection, NOMWID) + (2 * m_Format(m_Selection, HOVRSCN))
         While wid Mod MinWidthStep <> 0
             wid -= 1
         End While
         CFLed.Camviewer.SizeX = wid
         Do100msDelay()
-        Dim hgt As Integer = m_Format(m_Selection, 1) + (2 * m_Format(m_Selection, 5))
+        Dim hgt As Integer = m_Format(m_Selection, NOMHGHT) + (2 * m_Format(m_Selection, VOVRSCN))
         While hgt Mod MinHeightStep <> 0
             hgt -= 1
         End While
@@ -347,17 +346,17 @@ Public Class FrameFormat
             Case 1
                 ' Mirrored offset is sensor size minus stored offset minus capture size. Example:
                 ' sensor width 1920, offset 100, width 1440 gives 1920 - 100 - 1440 = 380.
-                ohoff = m_MaxWidth - m_Format(m_Selection, 2) - wid
-                ovoff = m_Format(m_Selection, 3)
+                ohoff = m_MaxWidth - m_Format(m_Selection, HOFFSET) - wid
+                ovoff = m_Format(m_Selection, VOFFSET)
             Case 2
-                ohoff = m_Format(m_Selection, 2)
-                ovoff = m_MaxHeight - m_Format(m_Selection, 3) - hgt
+                ohoff = m_Format(m_Selection, HOFFSET)
+                ovoff = m_MaxHeight - m_Format(m_Selection, VOFFSET) - hgt
             Case 3
-                ohoff = m_MaxWidth - m_Format(m_Selection, 2) - wid
-                ovoff = m_MaxHeight - m_Format(m_Selection, 3) - hgt
+                ohoff = m_MaxWidth - m_Format(m_Selection, HOFFSET) - wid
+                ovoff = m_MaxHeight - m_Format(m_Selection, VOFFSET) - hgt
             Case Else
-                ohoff = m_Format(m_Selection, 2)
-                ovoff = m_Format(m_Selection, 3)
+                ohoff = m_Format(m_Selection, HOFFSET)
+                ovoff = m_Format(m_Selection, VOFFSET)
         End Select
         ' Offsets are aligned to the sensor step only here, after mirroring. The offset handlers
         ' below store single-pixel values.
@@ -399,12 +398,12 @@ Public Class FrameFormat
     ''' the camera to full sensor.
     ''' </summary>
     Private Sub ShowFrameFormatOverlay()
-        Dim OH As Short = m_Format(m_Selection, 2)
-        Dim OV As Short = m_Format(m_Selection, 3)
+        Dim OH As Short = m_Format(m_Selection, HOFFSET)
+        Dim OV As Short = m_Format(m_Selection, VOFFSET)
         ' Short arithmetic: each term and the sum must stay at or below 32767, or CShort and the
         ' addition throw OverflowException.
-        Dim Wid As Short = CShort(m_Format(m_Selection, 0)) + CShort(m_Format(m_Selection, 4) * 2)
-        Dim Hgt As Short = CShort(m_Format(m_Selection, 1)) + CShort(m_Format(m_Selection, 5) * 2)
+        Dim Wid As Short = CShort(m_Format(m_Selection, NOMWID)) + CShort(m_Format(m_Selection, HOVRSCN) * 2)
+        Dim Hgt As Short = CShort(m_Format(m_Selection, NOMHGHT)) + CShort(m_Format(m_Selection, VOVRSCN) * 2)
         CFLed.Camviewer.ClearAlphaLayer = True
         ' Blocks the UI thread for 200 ms on every redraw.
         Threading.Thread.Sleep(200)
@@ -534,11 +533,11 @@ Public Class FrameFormat
     ''' </summary>
     Private Sub NudHorizOffset_ValueChanged(sender As Object, e As EventArgs) Handles NudHorizOffset.ValueChanged
         If AllowEvents Then
-            If (m_Format(m_Selection, 0) + 2 * m_Format(m_Selection, 4) + NudHorizOffset.Value > m_MaxWidth) Then
-                m_Format(m_Selection, 2) = m_MaxWidth - m_Format(m_Selection, 0) - 2 * m_Format(m_Selection, 4)
-                NudHorizOffset.Value = m_Format(m_Selection, 2)
+            If (m_Format(m_Selection, NOMWID) + 2 * m_Format(m_Selection, HOVRSCN) + NudHorizOffset.Value > m_MaxWidth) Then
+                m_Format(m_Selection, HOFFSET) = m_MaxWidth - m_Format(m_Selection, NOMWID) - 2 * m_Format(m_Selection, HOVRSCN)
+                NudHorizOffset.Value = m_Format(m_Selection, HOFFSET)
             Else
-                m_Format(m_Selection, 2) = NudHorizOffset.Value
+                m_Format(m_Selection, HOFFSET) = NudHorizOffset.Value
             End If
 
             LoadTheForm()
@@ -552,10 +551,10 @@ Public Class FrameFormat
     ''' </summary>
     Private Sub NudVertOffset_ValueChanged(sender As Object, e As EventArgs) Handles NudVertOffset.ValueChanged
         If AllowEvents Then
-            If (m_Format(m_Selection, 1) + 2 * m_Format(m_Selection, 5) + NudVertOffset.Value > m_MaxHeight) Then
-                NudVertOffset.Value = m_MaxHeight - m_Format(m_Selection, 1) - 2 * m_Format(m_Selection, 5)
+            If (m_Format(m_Selection, NOMHGHT) + 2 * m_Format(m_Selection, VOVRSCN) + NudVertOffset.Value > m_MaxHeight) Then
+                NudVertOffset.Value = m_MaxHeight - m_Format(m_Selection, NOMHGHT) - 2 * m_Format(m_Selection, VOVRSCN)
             End If
-            m_Format(m_Selection, 3) = NudVertOffset.Value
+            m_Format(m_Selection, VOFFSET) = NudVertOffset.Value
             LoadTheForm()
             ShowFrameFormatOverlay()
         End If
@@ -566,20 +565,20 @@ Public Class FrameFormat
     ''' check AllowEvents. The offset is pulled left one pixel at a time until nominal + offset +
     ''' 2*overscan fits the sensor. Overscan shrinks by 2 only once the offset reaches 0.
     ''' </summary>
-    Private Sub NudWidthOverScan_ValueChanged(sender As Object, e As EventArgs) Handles NudWidthOverScan.Click
-        m_Format(m_Selection, 4) = NudWidthOverScan.Value
-        While ((m_Format(m_Selection, 0) + m_Format(m_Selection, 2) + 2 * m_Format(m_Selection, 4)) > m_MaxWidth)
-            If m_Format(m_Selection, 2) > 0 Then
-                m_Format(m_Selection, 2) -= 1
+    Private Sub NudWidthOverScan_Click(sender As Object, e As EventArgs) Handles NudWidthOverScan.Click
+        m_Format(m_Selection, HOVRSCN) = NudWidthOverScan.Value
+        While ((m_Format(m_Selection, NOMWID) + m_Format(m_Selection, HOFFSET) + 2 * m_Format(m_Selection, HOVRSCN)) > m_MaxWidth)
+            If m_Format(m_Selection, HOFFSET) > 0 Then
+                m_Format(m_Selection, HOFFSET) -= 1
             Else
-                m_Format(m_Selection, 4) -= 2
+                m_Format(m_Selection, HOVRSCN) -= 2
             End If
         End While
-        NudWidthOverScan.Value = m_Format(m_Selection, 4)
+        NudWidthOverScan.Value = m_Format(m_Selection, HOVRSCN)
         ' If the offset changed, setting NudHorizOffset raises its ValueChanged, which redraws.
         ' Otherwise the redraw is done here, so the overlay is redrawn once either way.
-        If NudHorizOffset.Value <> m_Format(m_Selection, 2) Then
-            NudHorizOffset.Value = m_Format(m_Selection, 2)
+        If NudHorizOffset.Value <> m_Format(m_Selection, HOFFSET) Then
+            NudHorizOffset.Value = m_Format(m_Selection, HOFFSET)
         Else
             LoadTheForm()
             ShowFrameFormatOverlay()
@@ -590,18 +589,18 @@ Public Class FrameFormat
     ''' Vertical counterpart of the width overscan handler. It also runs on Click and moves the top
     ''' offset before it shrinks the overscan.
     ''' </summary>
-    Private Sub NudHeightOverScan_ValueChanged(sender As Object, e As EventArgs) Handles NudHeightOverScan.Click
-        m_Format(m_Selection, 5) = NudHeightOverScan.Value
-        While ((m_Format(m_Selection, 1) + m_Format(m_Selection, 3) + 2 * m_Format(m_Selection, 5)) > m_MaxHeight)
-            If m_Format(m_Selection, 3) > 0 Then
-                m_Format(m_Selection, 3) -= 1
+    Private Sub NudHeightOverScan_Click(sender As Object, e As EventArgs) Handles NudHeightOverScan.Click
+        m_Format(m_Selection, VOVRSCN) = NudHeightOverScan.Value
+        While ((m_Format(m_Selection, NOMHGHT) + m_Format(m_Selection, VOFFSET) + 2 * m_Format(m_Selection, VOVRSCN)) > m_MaxHeight)
+            If m_Format(m_Selection, VOFFSET) > 0 Then
+                m_Format(m_Selection, VOFFSET) -= 1
             Else
-                m_Format(m_Selection, 5) -= 2
+                m_Format(m_Selection, VOVRSCN) -= 2
             End If
         End While
-        NudHeightOverScan.Value = m_Format(m_Selection, 5)
-        If NudVertOffset.Value <> m_Format(m_Selection, 3) Then
-            NudVertOffset.Value = m_Format(m_Selection, 3)
+        NudHeightOverScan.Value = m_Format(m_Selection, VOVRSCN)
+        If NudVertOffset.Value <> m_Format(m_Selection, VOFFSET) Then
+            NudVertOffset.Value = m_Format(m_Selection, VOFFSET)
         Else
             LoadTheForm()
             ShowFrameFormatOverlay()
@@ -616,13 +615,13 @@ Public Class FrameFormat
         If AllowEvents Then
 
             If (m_Selection > 11) Then
-                m_Format(m_Selection, 0) = NudCustWidth.Value
+                m_Format(m_Selection, NOMWID) = NudCustWidth.Value
                 ' Pulls the offset left until width + offset fits the sensor.
-                While ((m_Format(m_Selection, 0) + m_Format(m_Selection, 2)) > m_MaxWidth)
-                    m_Format(m_Selection, 2) -= 1
+                While ((m_Format(m_Selection, NOMWID) + m_Format(m_Selection, HOFFSET)) > m_MaxWidth)
+                    m_Format(m_Selection, HOFFSET) -= 1
                 End While
-                If NudHorizOffset.Value <> m_Format(m_Selection, 2) Then
-                    NudHorizOffset.Value = m_Format(m_Selection, 2)
+                If NudHorizOffset.Value <> m_Format(m_Selection, HOFFSET) Then
+                    NudHorizOffset.Value = m_Format(m_Selection, HOFFSET)
                 Else
                     LoadTheForm()
                     ShowFrameFormatOverlay()
@@ -634,12 +633,12 @@ Public Class FrameFormat
     Private Sub NudCustHeight_ValueChanged(sender As Object, e As EventArgs) Handles NudCustHeight.ValueChanged
         If AllowEvents Then
             If (m_Selection > 11) Then
-                m_Format(m_Selection, 1) = NudCustHeight.Value
-                While ((m_Format(m_Selection, 1) + m_Format(m_Selection, 3)) > m_MaxHeight)
-                    m_Format(m_Selection, 3) -= 1
+                m_Format(m_Selection, NOMHGHT) = NudCustHeight.Value
+                While ((m_Format(m_Selection, NOMHGHT) + m_Format(m_Selection, VOFFSET)) > m_MaxHeight)
+                    m_Format(m_Selection, VOFFSET) -= 1
                 End While
-                If NudVertOffset.Value <> m_Format(m_Selection, 3) Then
-                    NudVertOffset.Value = m_Format(m_Selection, 3)
+                If NudVertOffset.Value <> m_Format(m_Selection, VOFFSET) Then
+                    NudVertOffset.Value = m_Format(m_Selection, VOFFSET)
                 Else
                     LoadTheForm()
                     ShowFrameFormatOverlay()
@@ -654,21 +653,21 @@ Public Class FrameFormat
     ''' NudHorizOffset, whose ValueChanged handler clamps and redraws as well.
     ''' </summary>
     Private Sub buCentreWidth_Click(sender As Object, e As EventArgs) Handles buCentreWidth.Click
-        Dim Coffset As Integer = (m_MaxWidth - m_Format(m_Selection, 0) - (2 * m_Format(m_Selection, 4))) \ 2
+        Dim Coffset As Integer = (m_MaxWidth - m_Format(m_Selection, NOMWID) - (2 * m_Format(m_Selection, HOVRSCN))) \ 2
         While Coffset Mod MinXoffsetStep <> 0
             Coffset -= 1
         End While
-        m_Format(m_Selection, 2) = Coffset
+        m_Format(m_Selection, HOFFSET) = Coffset
         LoadTheForm()
         ShowFrameFormatOverlay()
     End Sub
 
     Private Sub buCentreHeight_Click(sender As Object, e As EventArgs) Handles buCentreHeight.Click
-        Dim Coffset As Integer = (m_MaxHeight - m_Format(m_Selection, 1) - (2 * m_Format(m_Selection, 5))) \ 2
+        Dim Coffset As Integer = (m_MaxHeight - m_Format(m_Selection, NOMHGHT) - (2 * m_Format(m_Selection, VOVRSCN))) \ 2
         While Coffset Mod MinYoffsetStep <> 0
             Coffset -= 1
         End While
-        m_Format(m_Selection, 3) = Coffset
+        m_Format(m_Selection, VOFFSET) = Coffset
         LoadTheForm()
         ShowFrameFormatOverlay()
     End Sub
@@ -690,31 +689,31 @@ Public Class FrameFormat
             If (m_FormatAspectRatio(i) < m_SensorAspectRatio) Then 'new height = sensor max height
                 ' Assigning a Double to an Integer under Option Strict Off rounds to nearest, half
                 ' to even, before the step loop rounds down.
-                hgt = (m_MaxHeight * m_FormatAspectRatio(i))
-                While (hgt Mod MinWidthStep) <> 0
-                    hgt -= 1
+                wid = (m_MaxHeight * m_FormatAspectRatio(i))
+                While (wid Mod MinWidthStep) <> 0
+                    wid -= 1
                 End While
 
-                OffsetX = (m_MaxWidth - hgt) \ 2
+                OffsetX = (m_MaxWidth - wid) \ 2
                 While (OffsetX Mod MinXoffsetStep) <> 0
                     OffsetX -= 1
                 End While
 
-                clsConfigManager(dsname, "Format_" + i.ToString, "NomWidth", "") = hgt.ToString
+                clsConfigManager(dsname, "Format_" + i.ToString, "NomWidth", "") = wid.ToString
                 clsConfigManager(dsname, "Format_" + i.ToString, "MomHeight", "") = m_MaxHeight.ToString
                 clsConfigManager(dsname, "Format_" + i.ToString, "HorizOffset", "") = OffsetX.ToString
                 clsConfigManager(dsname, "Format_" + i.ToString, "VertOffset", "") = 0.ToString
             Else 'new width = sensor max width
-                wid = (m_MaxWidth / m_FormatAspectRatio(i))
-                While (wid Mod MinHeightStep) <> 0
-                    wid -= 1
+                hgt = (m_MaxWidth / m_FormatAspectRatio(i))
+                While (hgt Mod MinHeightStep) <> 0
+                    hgt -= 1
                 End While
-                OffsetX = (m_MaxHeight - wid) \ 2
+                OffsetX = (m_MaxHeight - hgt) \ 2
                 While (OffsetX Mod MinYoffsetStep) <> 0
                     OffsetX -= 1
                 End While
                 clsConfigManager(dsname, "Format_" + i.ToString, "NomWidth", "") = m_MaxWidth.ToString
-                clsConfigManager(dsname, "Format_" + i.ToString, "MomHeight", "") = wid.ToString
+                clsConfigManager(dsname, "Format_" + i.ToString, "MomHeight", "") = hgt.ToString
                 clsConfigManager(dsname, "Format_" + i.ToString, "HorizOffset", "") = 0.ToString
                 clsConfigManager(dsname, "Format_" + i.ToString, "VertOffset", "") = OffsetX.ToString
 
@@ -834,17 +833,17 @@ Public Class FrameFormat
         Dim clsConfigManager As New clsConfigManager
         For i As Integer = 0 To 19
             clsConfigManager(m_SensorName, "Format_" + i.ToString, "NomWidth", "") _
-                                                  = m_Format(i, 0).ToString
+                                                  = m_Format(i, NOMWID).ToString
             clsConfigManager(m_SensorName, "Format_" + i.ToString, "MomHeight", "") _
-                                                  = m_Format(i, 1).ToString
+                                                  = m_Format(i, NOMHGHT).ToString
             clsConfigManager(m_SensorName, "Format_" + i.ToString, "HorizOffset", "") _
-                                                  = m_Format(i, 2).ToString
+                                                  = m_Format(i, HOFFSET).ToString
             clsConfigManager(m_SensorName, "Format_" + i.ToString, "VertOffset", "") _
-                                                  = m_Format(i, 3).ToString
+                                                  = m_Format(i, VOFFSET).ToString
             clsConfigManager(m_SensorName, "Format_" + i.ToString, "HorizOverscan", "") _
-                                                  = m_Format(i, 4).ToString
+                                                  = m_Format(i, HOVRSCN).ToString
             clsConfigManager(m_SensorName, "Format_" + i.ToString, "VertOverscan", "") _
-                                                  = m_Format(i, 5).ToString
+                                                  = m_Format(i, VOVRSCN).ToString
         Next
         'save the custom names
         For i As Integer = 0 To 7

@@ -11,7 +11,7 @@ Public Class FrmCalibrate
     Private Sub BuNext_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BuNext.Click
         BuReset.Enabled = False
         Select Case CalibrateMode
-            Case 3
+            Case CAL_START
                 LaCalibrateInstructions.Text = "Increase reel motor sliders until each motor just starts to rotate. Click Next when done."
                 VsTakeupTrim.Maximum = 8
                 VsSupplyTrim.Maximum = 8
@@ -27,8 +27,8 @@ Public Class FrmCalibrate
                 LaSuTrim.Visible = True
                 CFLed.PICUSBobj.TakeUpReelValue = 126
                 CFLed.PICUSBobj.SupplyReelValue = 126
-                CalibrateMode = 4
-            Case 4
+                CalibrateMode = CAL_PAUSE1
+            Case CAL_PAUSE1
                 ' Taken while both reels run at 126 plus the operator's trim. This becomes the 0N
                 ' point.
                 SensorLog(0, 0) = CFLed.PICUSBobj.SGsTorqueNow
@@ -39,8 +39,8 @@ Public Class FrmCalibrate
                 LaSuTrim.Visible = False
                 CFLed.CFLedobj.SetReelsToSlack()
                 LaCalibrateInstructions.Text = "Load 75mm dia test reel system, ensure wind is not loose. Click Next when done."
-                CalibrateMode = 1
-            Case 1
+                CalibrateMode = CAL_1N
+            Case CAL_1N
                 CFLed.CFLedobj.SetCapstanLock(True)
                 ' Hidden before any DoEvents, so Next, Cancel or Reset cannot be clicked again
                 ' while the packet loops below pump messages.
@@ -67,19 +67,19 @@ Public Class FrmCalibrate
                 Loop Until CFLed.PICUSBobj.USBbusy = True
                 Do
                 Loop Until CFLed.PICUSBobj.USBbusy = False
-                CFLed.PICUSBobj.ComPacketTypeToSend = 10
+                CFLed.PICUSBobj.ComPacketTypeToSend = COM_WRITE_HEF1
                 ' Pumps messages until ComPacketLastSent is no longer 10.
-                Do While CFLed.PICUSBobj.ComPacketLastSent = 10
+                Do While CFLed.PICUSBobj.ComPacketLastSent = COM_WRITE_HEF1
                     Application.DoEvents()
                 Loop
                 TensionCalibrated = True
-                CalibrateMode = 6
+                CalibrateMode = CAL_DONE
 
                 'Now save the calibration data to the log file
                 Try
                     Dim TmpFn As String = DataDir & "\" & "CalData.txt"
-                    Dim FileReader As System.IO.StreamWriter
-                    FileReader = My.Computer.FileSystem.OpenTextFileWriter(TmpFn, True)
+                    Dim FileWriter As System.IO.StreamWriter
+                    FileWriter = My.Computer.FileSystem.OpenTextFileWriter(TmpFn, True)
                     Dim TmpStr As String = ""
                     For ct = 0 To 8
                         TmpStr = TmpStr & "," & SensorLog(0, ct).ToString
@@ -99,9 +99,9 @@ Public Class FrmCalibrate
                     ' readings, 9 takeup readings, six Ncal values, SuTrim and TuTrim. The file is
                     ' opened in append mode.
                     TmpStr = Year(Now).ToString & Month(Now).ToString("00") & Microsoft.VisualBasic.Day(Now).ToString("00") & "_" & Microsoft.VisualBasic.DateAndTime.Hour(Now).ToString("00") & Minute(Now).ToString("00") & Microsoft.VisualBasic.DateAndTime.Second(Now).ToString("00") & TmpStr
-                    FileReader.WriteLine(TmpStr)
-                    FileReader.Close()
-                    FileReader.Dispose()
+                    FileWriter.WriteLine(TmpStr)
+                    FileWriter.Close()
+                    FileWriter.Dispose()
                 Catch ex As Exception
                     MsgBox("Unable to write to calibration file. Check not open with another application.", MsgBoxStyle.OkOnly, "File write error")
                 End Try
@@ -121,7 +121,7 @@ Public Class FrmCalibrate
     End Sub
     Private Sub FrmCalibrate_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         LaCalibrateInstructions.Text = "Remove all film from the scanner and click Next when done."
-        CalibrateMode = 3
+        CalibrateMode = CAL_START
         CFLed.CFLedobj.SetCapstanLock(False)
         CFLed.CFLedobj.SetReelsToSlack()
         BuCancel.Visible = True
@@ -145,7 +145,7 @@ Public Class FrmCalibrate
         CFLed.CFLedobj.SetReelsToSlack()
         CFLed.CFLedobj.SetCapstanLock(False)
         Timer1.Enabled = False
-        CalibrateMode = 0
+        CalibrateMode = CAL_OFF
         CFLed.CFLedobj.FormUpdateTimer.Enabled = True
         VsTakeupTrim.Visible = False
         VsSupplyTrim.Visible = False
@@ -190,9 +190,7 @@ Public Class FrmCalibrate
     End Sub
 
     Private Sub BuReset_Click(sender As Object, e As EventArgs) Handles BuReset.Click
-        Dim response As MsgBoxResult
-        response = MsgBox("Click OK to clear previously saved values", MsgBoxStyle.OkCancel, "Calibration Reset")
-        If response = MsgBoxResult.Ok Then
+        If MsgBox("Click OK to clear previously saved values", MsgBoxStyle.OkCancel, "Calibration Reset") = MsgBoxResult.Ok Then
             VsSupplyTrim.Value = VsTakeupTrim.Maximum
             VsTakeupTrim.Value = VsSupplyTrim.Maximum
             TensionCalibrated = False
@@ -208,8 +206,8 @@ Public Class FrmCalibrate
             Loop Until CFLed.PICUSBobj.USBbusy = True
             Do
             Loop Until CFLed.PICUSBobj.USBbusy = False
-            CFLed.PICUSBobj.ComPacketTypeToSend = 10
-            Do While CFLed.PICUSBobj.ComPacketLastSent = 10
+            CFLed.PICUSBobj.ComPacketTypeToSend = COM_WRITE_HEF1
+            Do While CFLed.PICUSBobj.ComPacketLastSent = COM_WRITE_HEF1
                 Application.DoEvents()
             Loop
             MsgBox("Tension calibration values reset. Please now follow the calibration process")

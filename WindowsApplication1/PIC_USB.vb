@@ -160,7 +160,7 @@ Partial Public Class PIC_USB
     Dim m_AttachedState As Boolean = False
     Dim m_AttachedButBroken As Boolean = False
     Dim m_SendDataPacketPending As Boolean = False
-    Dim m_ComPacketLastSent As UInteger = 5
+    Dim m_ComPacketLastSent As UInteger = COM_RAM_WRITE_READ
     Public ReadOnly Property usbActive() As Integer
         Get
             Return m_USBactive
@@ -446,7 +446,7 @@ Partial Public Class PIC_USB
     ''' <summary>
     ''' Starts at 5, the RAM poll, so polling begins as soon as a device is attached.
     ''' </summary>
-    Dim m_ComPacketTypeToSend As UInteger = 5
+    Dim m_ComPacketTypeToSend As UInteger = COM_RAM_WRITE_READ
 
     Public WriteOnly Property SGs0N As UInteger
         Set(value As UInteger)
@@ -833,22 +833,22 @@ Partial Public Class PIC_USB
             ' Separate write and read handles are opened on one path. Both share read and write,
             ' or the second CreateFile would fail with a sharing violation.
             WriteHandleToUSBDevice = CreateFile(DevicePath, GENERIC_WRITE, FILE_SHARE_READ Or FILE_SHARE_WRITE, IntPtr.Zero, OPEN_EXISTING, 0, IntPtr.Zero)
-            Dim UsbDevice3AttachError As UInteger = CType(Marshal.GetLastWin32Error, UInteger)
+            Dim WriteAttachError As UInteger = CType(Marshal.GetLastWin32Error, UInteger)
             ReadHandleToUSBDevice = CreateFile(DevicePath, GENERIC_READ, FILE_SHARE_READ Or FILE_SHARE_WRITE, IntPtr.Zero, OPEN_EXISTING, 0, IntPtr.Zero)
-            Dim UsbDevice4AttachError As UInteger = CType(Marshal.GetLastWin32Error, UInteger)
+            Dim ReadAttachError As UInteger = CType(Marshal.GetLastWin32Error, UInteger)
             ' Success is judged from the last-error codes, not the handles. If only one handle
             ' opened, it is closed so that none is left open, and the state becomes
             ' AttachedButBroken.
-            If UsbDevice3AttachError = ERROR_SUCCESS And UsbDevice4AttachError = ERROR_SUCCESS Then 'Only if CreateFile succeeded to open read and write handles.
+            If WriteAttachError = ERROR_SUCCESS And ReadAttachError = ERROR_SUCCESS Then 'Only if CreateFile succeeded to open read and write handles.
                 m_AttachedState = True 'Now we'be attached the USB device and can read/write data to it.
                 m_AttachedButBroken = False
             Else
                 m_AttachedState = False 'Can't communicate with the USB device.
                 m_AttachedButBroken = True 'The device is detected but a handle can't be opened.
-                If UsbDevice3AttachError = ERROR_SUCCESS Then
+                If WriteAttachError = ERROR_SUCCESS Then
                     WriteHandleToUSBDevice.Close()
                 End If
-                If UsbDevice4AttachError = ERROR_SUCCESS Then
+                If ReadAttachError = ERROR_SUCCESS Then
                     ReadHandleToUSBDevice.Close()
                 End If
             End If
@@ -864,19 +864,19 @@ Partial Public Class PIC_USB
                 If CheckIfPresentAndGetUSBDevicePath() Then 'Check if device is present and get its device path.
                     If m_AttachedState = False Or m_AttachedButBroken = True Then 'If it wasn't previously attached and working then try to get read and write handles to the device.
                         WriteHandleToUSBDevice = CreateFile(DevicePath, GENERIC_WRITE, FILE_SHARE_READ Or FILE_SHARE_WRITE, IntPtr.Zero, OPEN_EXISTING, 0, IntPtr.Zero)
-                        Dim UsbDevice3AttachError As UInteger = CType(Marshal.GetLastWin32Error, UInteger)
+                        Dim WriteAttachError As UInteger = CType(Marshal.GetLastWin32Error, UInteger)
                         ReadHandleToUSBDevice = CreateFile(DevicePath, GENERIC_READ, FILE_SHARE_READ Or FILE_SHARE_WRITE, IntPtr.Zero, OPEN_EXISTING, 0, IntPtr.Zero)
-                        Dim UsbDevice4AttachError As UInteger = CType(Marshal.GetLastWin32Error, UInteger)
-                        If UsbDevice3AttachError = ERROR_SUCCESS And UsbDevice4AttachError = ERROR_SUCCESS Then 'Only if CreateFile succeeded to open read and write handles.
+                        Dim ReadAttachError As UInteger = CType(Marshal.GetLastWin32Error, UInteger)
+                        If WriteAttachError = ERROR_SUCCESS And ReadAttachError = ERROR_SUCCESS Then 'Only if CreateFile succeeded to open read and write handles.
                             m_AttachedState = True 'Now we've attached the USB device and can read/write data to it.
                             m_AttachedButBroken = False
                         Else
                             m_AttachedState = False 'Can't communicate with the USB device.
                             m_AttachedButBroken = True 'The device is detected but a handle can't be opened.
-                            If UsbDevice3AttachError = ERROR_SUCCESS Then
+                            If WriteAttachError = ERROR_SUCCESS Then
                                 WriteHandleToUSBDevice.Close()
                             End If
-                            If UsbDevice4AttachError = ERROR_SUCCESS Then
+                            If ReadAttachError = ERROR_SUCCESS Then
                                 ReadHandleToUSBDevice.Close()
                             End If
                         End If
@@ -945,14 +945,14 @@ Partial Public Class PIC_USB
 
                             ' The hardware ID property is a list of null-separated strings.
                             ' PtrToStringUni reads only the first, so only that ID is matched.
-                            Dim DevicePathFromRegistry As String = CType(Marshal.PtrToStringUni(DeviceInfoString), String)
+                            Dim DeviceIDFromRegistry As String = Marshal.PtrToStringUni(DeviceInfoString)
                             Marshal.FreeHGlobal(DeviceInfoString)
-                            DevicePathFromRegistry = DevicePathFromRegistry.ToLowerInvariant 'Force to lower case only for string comparison since PnP IDs etc. are stored as uppercase but may be returned as lowercase by Windows, depending on the API call.
+                            DeviceIDFromRegistry = DeviceIDFromRegistry.ToLowerInvariant 'Force to lower case only for string comparison since PnP IDs etc. are stored as uppercase but may be returned as lowercase by Windows, depending on the API call.
 
                             DeviceIDToFind = DeviceIDToFind.ToLowerInvariant 'Must compare to lower case and what you expect since the PnP ID may be returned as either lower or upper case depending on the API call, but the INF file you create will likely use upper case to conform to the standard. 
                             ' This is a substring match, so any hardware ID containing
                             ' DeviceIDToFind matches, whatever follows it.
-                            MatchFound = DevicePathFromRegistry.Contains(DeviceIDToFind)
+                            MatchFound = DeviceIDFromRegistry.Contains(DeviceIDToFind)
 
                             If MatchFound = True Then
 
@@ -971,7 +971,7 @@ Partial Public Class PIC_USB
                                 If (SetupDiGetDeviceInterfaceDetail(DeviceInfoSet, DeviceInterfaceData, pInterfaceDetailData, RequiredSize, IntPtr.Zero, IntPtr.Zero)) Then
                                     ' The path starts right after the 4-byte cbSize field.
                                     Dim pdevicePathName = New IntPtr(pInterfaceDetailData.ToInt64 + 4)
-                                    DevicePath = CType(Marshal.PtrToStringUni(pdevicePathName), String)
+                                    DevicePath = Marshal.PtrToStringUni(pdevicePathName)
 
                                     SetupDiDestroyDeviceInfoList(DeviceInfoSet) 'Clean up the old structure.
                                     Marshal.FreeHGlobal(pInterfaceDetailData)
@@ -1039,28 +1039,28 @@ Partial Public Class PIC_USB
                         ' caller's FlashPacket as it is, so it must already carry its own length
                         ' byte and checksum. Any other nonzero type resends the last packet built.
                         Select Case PacketType
-                            Case 15
+                            Case COM_EXIT_BOOTLOADER_MODE
                                 CreateExitBootPacket()
-                            Case 1
+                            Case COM_DO_FLASH_WRITE
                                 m_DataOutPacket = m_FlashPacket
                         End Select
                     Else 'Sending firmware packet, USB device is in communications application state.
                         ' Types 6, 9 and any type not listed build nothing, so the previous packet
                         ' is sent again.
                         Select Case PacketType
-                            Case 10
+                            Case COM_WRITE_HEF1
                                 CreateComHEF1packet()
-                            Case 11
+                            Case COM_WRITE_HEF2
                                 CreateComHEF2packet()
-                            Case 8
+                            Case COM_WRITE_POT
                                 CreateComPOTPacket()
-                            Case 20
+                            Case COM_WRITE_SINGLE_REG
                                 CreateRegWritePacket()
-                            Case 21
+                            Case COM_WRITE_REG_PAIR
                                 CreateLHRegWritePacket()
-                            Case 7
+                            Case COM_ENTER_BOOTLOADER_MODE
                                 CreateEnterBootPacket()
-                            Case 5
+                            Case COM_RAM_WRITE_READ
                                 CreateComRAMpacket()
                             Case 6
                             Case 9
@@ -1068,7 +1068,7 @@ Partial Public Class PIC_USB
                     End If
                     ' Type 0 means idle: nothing is written or read. USBbusy, set True just above,
                     ' stays True until a nonzero type is sent.
-                    If PacketType <> 0 Then
+                    If PacketType <> COM_NULL Then
                         ' Byte 0 is the report ID. A reply is accepted only if its byte 1 is also
                         ' &H82.
                         Buffer(0) = 0
@@ -1092,7 +1092,7 @@ Partial Public Class PIC_USB
                             ' ReadFile is synchronous here, so the worker waits for the reply
                             ' before it sleeps and sends again. A failed write or read changes no
                             ' state, so the request is simply retried on the next pass.
-                            If ReadFileManagedBuffer(ReadHandleToUSBDevice, ZeroReadBuffer, CInt(65), BytesRead, IntPtr.Zero) Then 'Read from USB device
+                            If ReadFileManagedBuffer(ReadHandleToUSBDevice, ZeroReadBuffer, 65, BytesRead, IntPtr.Zero) Then 'Read from USB device
                                 'success!
                                 Dim i1 As Integer
                                 Dim packidx As Integer = 2
@@ -1120,7 +1120,7 @@ Partial Public Class PIC_USB
                                         ' The IDs that follow are 16-bit values, low byte first:
                                         ' bytes &H34, &H12 give Revision &H1234. Sending then
                                         ' stops (type 0) until the caller sets 1 or 15.
-                                        Case 7
+                                        Case COM_ENTER_BOOTLOADER_MODE
                                             If (m_DataResponse(0) = &H7) And (m_DataResponse(1) = &HF) And (m_DataResponse(2) = Asc("B")) And (m_DataResponse(3) = Asc("L")) Then  'Confirm that the packet received is the correct type. 
                                                 m_Revision = CType(m_DataResponse(4) + 256 * m_DataResponse(5), UInteger)
                                                 m_Device = CType(m_DataResponse(6) + 256 * m_DataResponse(7), UInteger)
@@ -1128,51 +1128,51 @@ Partial Public Class PIC_USB
                                                 m_Config2 = CType(m_DataResponse(10) + 256 * m_DataResponse(11), UInteger)
                                                 m_BootloaderVersion = CType(m_DataResponse(12) + 256 * m_DataResponse(13), UInteger)
                                                 m_BootLoaderState = True
-                                                m_ComPacketTypeToSend = 0
+                                                m_ComPacketTypeToSend = COM_NULL
                                                 TensionCalibrated = False
                                             Else
                                                 MsgBox("Failed to enter bootloader mode", , "Programming Error")
-                                                m_ComPacketTypeToSend = 5
+                                                m_ComPacketTypeToSend = COM_RAM_WRITE_READ
                                                 m_BootLoaderState = False
                                                 ExtraDelayMS = 9
                                             End If
                                             m_SetBootLoaderMode = False
-                                            m_ComPacketLastSent = 0
-                                        Case 1
-                                            m_ComPacketTypeToSend = 0 ' tell code that button clicks may be accepted again
-                                            m_ComPacketLastSent = 0
-                                        Case 15
+                                            m_ComPacketLastSent = COM_NULL
+                                        Case COM_DO_FLASH_WRITE
+                                            m_ComPacketTypeToSend = COM_NULL ' tell code that button clicks may be accepted again
+                                            m_ComPacketLastSent = COM_NULL
+                                        Case COM_EXIT_BOOTLOADER_MODE
                                             ' Exit was acknowledged, so RAM polling resumes.
                                             ' ComPacketLastSent stays 15.
                                             m_BootLoaderState = False
                                             m_SetBootLoaderMode = False
-                                            m_ComPacketTypeToSend = 5
+                                            m_ComPacketTypeToSend = COM_RAM_WRITE_READ
                                         ' The write was acknowledged, so polling resumes after a
                                         ' short extra pause.
-                                        Case 10
-                                            m_ComPacketTypeToSend = 5
+                                        Case COM_WRITE_HEF1
+                                            m_ComPacketTypeToSend = COM_RAM_WRITE_READ
                                             ExtraDelayMS = 3
-                                        Case 11
-                                            m_ComPacketTypeToSend = 5
+                                        Case COM_WRITE_HEF2
+                                            m_ComPacketTypeToSend = COM_RAM_WRITE_READ
                                             ExtraDelayMS = 3
-                                        Case 8
-                                            m_ComPacketTypeToSend = 5
+                                        Case COM_WRITE_POT
+                                            m_ComPacketTypeToSend = COM_RAM_WRITE_READ
                                             ExtraDelayMS = 9
-                                        Case 20
-                                            m_ComPacketTypeToSend = 5
+                                        Case COM_WRITE_SINGLE_REG
+                                            m_ComPacketTypeToSend = COM_RAM_WRITE_READ
                                             ExtraDelayMS = 9
-                                        Case 21
-                                            m_ComPacketTypeToSend = 5
+                                        Case COM_WRITE_REG_PAIR
+                                            m_ComPacketTypeToSend = COM_RAM_WRITE_READ
                                             ExtraDelayMS = 9
                                         ' The same signature in reply to a RAM poll means the
                                         ' board is already in its bootloader. Polling stops rather
                                         ' than decoding the reply as RAM data.
-                                        Case 5
+                                        Case COM_RAM_WRITE_READ
                                             If (m_DataResponse(0) = &H7) And (m_DataResponse(1) = &HF) And (m_DataResponse(2) = Asc("B")) And (m_DataResponse(3) = Asc("L")) Then  'Confirm that the packet received is the correct type. 
                                                 MsgBox("Firmware in Bootloader Mode", , "CAUTION!")
                                                 m_BootLoaderState = True
-                                                m_ComPacketLastSent = 0
-                                                m_ComPacketTypeToSend = 0
+                                                m_ComPacketLastSent = COM_NULL
+                                                m_ComPacketTypeToSend = COM_NULL
                                             Else
                                                 ExtraDelayMS = 0
                                                 ' RAM reply fields are 16-bit values, low byte
@@ -1598,7 +1598,7 @@ Partial Public Class PIC_USB
         End If
 
         ' set flags for motor updates
-        Packet(25) = CType(m_MotorUpdateFlags, Byte)
+        Packet(25) = m_MotorUpdateFlags
 
         ' calc profile offset and stretch
         Dim offset As Integer

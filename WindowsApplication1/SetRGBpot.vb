@@ -22,7 +22,7 @@ Public Class SetRGBpot
     ''' Runs on Shown, not Load. PixFactor is 2^(bits - 8), so a 12-bit camera gives 16, and any
     ''' other depth is treated as 8-bit.
     ''' </summary>
-    Private Sub SetRGBPot_Load(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub SetRGBPot_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         previewState = CFLed.PICUSBobj.InternalFlash
         m_Cancel = False
         If BayerCamera Then laCameraType.Text = "" Else laCameraType.Text = " Ensure diffuser for Mono camera is installed"
@@ -73,7 +73,7 @@ Public Class SetRGBpot
         Loop
         Do Until CFLed.PICUSBobj.USBbusy = False
         Loop
-        CFLed.PICUSBobj.ComPacketTypeToSend = 8
+        CFLed.PICUSBobj.ComPacketTypeToSend = COM_WRITE_POT
     End Sub
 
     Private Sub buAutoGreen_Click(sender As Object, e As EventArgs) Handles buAutoGreen.Click
@@ -87,14 +87,14 @@ Public Class SetRGBpot
         CFLed.PICUSBobj.I2CPotData = m_Redpot   'max 255
         SyncWithComms()
         'set Apot to min
-        Do Until CFLed.PICUSBobj.ComPacketLastSent <> 8
+        Do Until CFLed.PICUSBobj.ComPacketLastSent <> COM_WRITE_POT
             Application.DoEvents()
         Loop
         CFLed.PICUSBobj.I2CPotAddr = &H0            'SetApot
         CFLed.PICUSBobj.I2CPotData = m_Greenpot      'min 114 max 132
         SyncWithComms()
         'set Bpot to max
-        Do Until CFLed.PICUSBobj.ComPacketLastSent <> 8
+        Do Until CFLed.PICUSBobj.ComPacketLastSent <> COM_WRITE_POT
             Application.DoEvents()
         Loop
 
@@ -133,9 +133,9 @@ Public Class SetRGBpot
         Dim BlueADC As Integer
         Dim RedADC As Integer
         Dim GreenADC As Integer
-        Dim Set_Gpot As Integer
-        Dim Set_Bpot As Integer
-        Dim Set_Rpot As Integer
+        Dim GreenLevel As Integer
+        Dim BlueLevel As Integer
+        Dim TargetLevel As Integer
         Dim RedLevel As Integer
         If cbLEDv2.Checked = True Then GreenADCmax = 149
         laProg1.Text = "Green"
@@ -151,7 +151,7 @@ Public Class SetRGBpot
             CFLed.PICUSBobj.I2CPotAddr = &H0       'SetApot
             CFLed.PICUSBobj.I2CPotData = m_Greenpot
             SyncWithComms()
-            Do Until CFLed.PICUSBobj.ComPacketLastSent <> 8
+            Do Until CFLed.PICUSBobj.ComPacketLastSent <> COM_WRITE_POT
                 Application.DoEvents()
             Loop
             Waitms(200)
@@ -181,23 +181,23 @@ Public Class SetRGBpot
             ' The channel maximum is divided by PixFactor to reach an 8-bit scale, and the Single
             ' result is rounded when stored in an Integer. For example, 2600 / 16 = 162.5 gives
             ' 162.
-            Set_Gpot = CFLed.Camviewer.ChanImageStatMax(2) / PixFactor
+            GreenLevel = CFLed.Camviewer.ChanImageStatMax(2) / PixFactor
             laGreenOK.BackColor = System.Drawing.Color.Red
             Application.DoEvents()
-        Loop Until (Set_Gpot > 150 And Set_Gpot < 200) Or m_Cancel
+        Loop Until (GreenLevel > 150 And GreenLevel < 200) Or m_Cancel
         laMessage.Visible = False
         laGreenOK.BackColor = System.Drawing.Color.Green
         If m_Cancel Then Exit Sub
-        ' Set_Rpot is the target that the blue and red stages must exceed. For a Bayer camera it
+        ' TargetLevel is the target that the blue and red stages must exceed. For a Bayer camera it
         ' is refreshed from green on every pass; for mono it keeps the level captured here.
-        Set_Rpot = Set_Gpot
+        TargetLevel = GreenLevel
         If Not BayerCamera Then
             CFLed.PICUSBobj.GreenOn = False
             CFLed.PICUSBobj.BlueOn = True
         End If
         laProg1.Text = "Blue:"
         ProgressBar1.Value = 0
-        ProgressBar1.Maximum = Set_Gpot + 10
+        ProgressBar1.Maximum = GreenLevel + 10
         ' Each stage stops at the first of these: the channel peak passes the target, the pot
         ' reaches 0, or that LED's ADC passes 600.
         Do
@@ -211,18 +211,18 @@ Public Class SetRGBpot
             CFLed.PICUSBobj.I2CPotAddr = &H10       'SetBot
             CFLed.PICUSBobj.I2CPotData = m_Bluepot
             SyncWithComms()
-            Do Until CFLed.PICUSBobj.ComPacketLastSent <> 8
+            Do Until CFLed.PICUSBobj.ComPacketLastSent <> COM_WRITE_POT
                 Application.DoEvents()
             Loop
             Waitms(200)
-            Set_Gpot = CFLed.Camviewer.ChanImageStatMax(2) / PixFactor
-            If BayerCamera Then Set_Rpot = Set_Gpot
-            Set_Bpot = CFLed.Camviewer.ChanImageStatMax(3) / PixFactor
-            If Set_Bpot > ProgressBar1.Maximum Then ProgressBar1.Maximum = Set_Bpot + 10
-            ProgressBar1.Value = Set_Bpot
+            GreenLevel = CFLed.Camviewer.ChanImageStatMax(2) / PixFactor
+            If BayerCamera Then TargetLevel = GreenLevel
+            BlueLevel = CFLed.Camviewer.ChanImageStatMax(3) / PixFactor
+            If BlueLevel > ProgressBar1.Maximum Then ProgressBar1.Maximum = BlueLevel + 10
+            ProgressBar1.Value = BlueLevel
             ReadADCs()
             BlueADC = m_BlueADC
-        Loop Until Set_Bpot > Set_Rpot * 1.0 Or m_Bluepot = OutputMin Or BlueADC > BLueADCmax
+        Loop Until BlueLevel > TargetLevel * 1.0 Or m_Bluepot = OutputMin Or BlueADC > BLueADCmax
         ProgressBar2.Value = 2
 
         laProg1.Text = "Red:"
@@ -243,19 +243,19 @@ Public Class SetRGBpot
             CFLed.PICUSBobj.I2CPotAddr = &H60       'SetRpot
             CFLed.PICUSBobj.I2CPotData = m_Redpot
             SyncWithComms()
-            Do Until CFLed.PICUSBobj.ComPacketLastSent <> 8
+            Do Until CFLed.PICUSBobj.ComPacketLastSent <> COM_WRITE_POT
                 Application.DoEvents()
             Loop
             Waitms(200)
-            Set_Gpot = CFLed.Camviewer.ChanImageStatMax(2) / PixFactor
-            If BayerCamera Then Set_Rpot = Set_Gpot
+            GreenLevel = CFLed.Camviewer.ChanImageStatMax(2) / PixFactor
+            If BayerCamera Then TargetLevel = GreenLevel
             RedLevel = CFLed.Camviewer.ChanImageStatMax(1) / PixFactor
             If RedLevel > ProgressBar1.Maximum Then ProgressBar1.Maximum = RedLevel + 10
             ProgressBar1.Value = RedLevel
             ReadADCs()
             RedADC = m_RedADC
             'now decrease R pot until red exceeds green
-        Loop Until RedLevel > Set_Rpot * 1.0 Or m_Redpot = OutputMin Or RedADC > RedADCmax
+        Loop Until RedLevel > TargetLevel * 1.0 Or m_Redpot = OutputMin Or RedADC > RedADCmax
         ProgressBar2.Value = 3
         laProg1.Text = "Blue:"
         If m_Cancel Then Exit Sub
@@ -280,19 +280,19 @@ Public Class SetRGBpot
                 CFLed.PICUSBobj.I2CPotAddr = &H10       'SetBpot
                 CFLed.PICUSBobj.I2CPotData = m_Bluepot
                 SyncWithComms()
-                Do Until CFLed.PICUSBobj.ComPacketLastSent <> 8
+                Do Until CFLed.PICUSBobj.ComPacketLastSent <> COM_WRITE_POT
                     Application.DoEvents()
                 Loop
                 Waitms(200)
-                Set_Gpot = CFLed.Camviewer.ChanImageStatMax(2) / PixFactor
-                If BayerCamera Then Set_Rpot = Set_Gpot
-                Set_Bpot = CFLed.Camviewer.ChanImageStatMax(3) / PixFactor
-                If Set_Bpot > ProgressBar1.Maximum Then ProgressBar1.Maximum = Set_Bpot + 10
-                ProgressBar1.Value = Set_Bpot
+                GreenLevel = CFLed.Camviewer.ChanImageStatMax(2) / PixFactor
+                If BayerCamera Then TargetLevel = GreenLevel
+                BlueLevel = CFLed.Camviewer.ChanImageStatMax(3) / PixFactor
+                If BlueLevel > ProgressBar1.Maximum Then ProgressBar1.Maximum = BlueLevel + 10
+                ProgressBar1.Value = BlueLevel
                 ReadADCs()
                 BlueADC = m_BlueADC
                 Application.DoEvents()
-            Loop Until Set_Bpot > Set_Gpot * 1.0 Or m_Bluepot = OutputMin Or BlueADC > BLueADCmax
+            Loop Until BlueLevel > GreenLevel * 1.0 Or m_Bluepot = OutputMin Or BlueADC > BLueADCmax
         End If
         ' m_Bluepotplus starts from the balanced blue setting. For a mono camera it is stored
         ' unchanged.
@@ -319,7 +319,7 @@ Public Class SetRGBpot
                 CFLed.PICUSBobj.I2CPotAddr = &H10       'SetBpot
                 CFLed.PICUSBobj.I2CPotData = m_Bluepotplus
                 SyncWithComms()
-                Do Until CFLed.PICUSBobj.ComPacketLastSent <> 8
+                Do Until CFLed.PICUSBobj.ComPacketLastSent <> COM_WRITE_POT
                     Application.DoEvents()
                 Loop
                 Waitms(200)
@@ -330,7 +330,7 @@ Public Class SetRGBpot
             Loop Until BlueADC > BLueADCmax Or m_Bluepotplus = OutputMin
             CFLed.PICUSBobj.I2CPotAddr = &H10      'put back to original
             CFLed.PICUSBobj.I2CPotData = m_Bluepot
-            SyncWithComms() : Do Until CFLed.PICUSBobj.ComPacketLastSent <> 8
+            SyncWithComms() : Do Until CFLed.PICUSBobj.ComPacketLastSent <> COM_WRITE_POT
                 Application.DoEvents()
             Loop
         End If
@@ -341,7 +341,7 @@ Public Class SetRGBpot
         CFLed.PICUSBobj.I2CPotAddr = &H80         'Red cal
         CFLed.PICUSBobj.I2CPotData = m_Redpot
         SyncWithComms()
-        Do Until CFLed.PICUSBobj.ComPacketLastSent <> 8
+        Do Until CFLed.PICUSBobj.ComPacketLastSent <> COM_WRITE_POT
             Application.DoEvents()
         Loop
         'set Apot small
@@ -349,14 +349,14 @@ Public Class SetRGBpot
         CFLed.PICUSBobj.I2CPotData = m_Greenpot   'min 100ma max 127
         SyncWithComms()
 
-        Do Until CFLed.PICUSBobj.ComPacketLastSent <> 8
+        Do Until CFLed.PICUSBobj.ComPacketLastSent <> COM_WRITE_POT
             Application.DoEvents()
         Loop
         CFLed.PICUSBobj.I2CPotAddr = &H30            'Blue Cal
         CFLed.PICUSBobj.I2CPotData = m_Bluepot       'min 130 max 255 (128+ is plus)
         SyncWithComms()
 
-        Do Until CFLed.PICUSBobj.ComPacketLastSent <> 8
+        Do Until CFLed.PICUSBobj.ComPacketLastSent <> COM_WRITE_POT
             Application.DoEvents()
         Loop
 
@@ -370,7 +370,7 @@ Public Class SetRGBpot
         Loop
         Do Until CFLed.PICUSBobj.USBbusy = False
         Loop
-        CFLed.PICUSBobj.ComPacketTypeToSend = 11 'load pots
+        CFLed.PICUSBobj.ComPacketTypeToSend = COM_WRITE_HEF2 'load pots
         ' Closing runs from here as well as from Cancel, so auto exposure and the preview are
         ' restored on both paths.
         Me.Close()
@@ -385,7 +385,7 @@ Public Class SetRGBpot
         Me.Close()
     End Sub
 
-    Private Sub SetRGBPWM_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
+    Private Sub SetRGBpot_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
 
         AutoRGBadjust = False
         LaserOn = laserState
@@ -412,7 +412,7 @@ Public Class SetRGBpot
         Dim ADC As Integer = CFLed.PICUSBobj.LasDetPk
         If ADC > 400 Then
             ADC -= 52 ' to allow for max film given in spec
-            CFLed.PICUSBobj.SetDataL = Int(ADC Mod 256)
+            CFLed.PICUSBobj.SetDataL = ADC Mod 256
             CFLed.PICUSBobj.SetDataH = ADC \ 256
             CFLed.PICUSBobj.SetRegL = &H9C
             CFLed.PICUSBobj.SetRegH = 5
@@ -420,8 +420,8 @@ Public Class SetRGBpot
             Loop
             Do Until CFLed.PICUSBobj.USBbusy = False
             Loop
-            CFLed.PICUSBobj.ComPacketTypeToSend = 21 'WriteInt
-            Do Until CFLed.PICUSBobj.ComPacketLastSent <> 21
+            CFLed.PICUSBobj.ComPacketTypeToSend = COM_WRITE_REG_PAIR 'WriteInt
+            Do Until CFLed.PICUSBobj.ComPacketLastSent <> COM_WRITE_REG_PAIR
                 Application.DoEvents()
             Loop
             CFLed.PICUSBobj.DataByte = &H20       'set theshold
@@ -431,7 +431,7 @@ Public Class SetRGBpot
             Loop
             Do Until CFLed.PICUSBobj.USBbusy = False
             Loop
-            CFLed.PICUSBobj.ComPacketTypeToSend = 20 'WriteReg
+            CFLed.PICUSBobj.ComPacketTypeToSend = COM_WRITE_SINGLE_REG 'WriteReg
 
             CFLed.PICUSBobj.RedPot = CFLed.PICUSBobj.RedPotCal
             CFLed.PICUSBobj.GreenPot = CFLed.PICUSBobj.GreenPotCal
@@ -441,7 +441,7 @@ Public Class SetRGBpot
             Loop
             Do Until CFLed.PICUSBobj.USBbusy = False
             Loop
-            CFLed.PICUSBobj.ComPacketTypeToSend = 11 'send as pots
+            CFLed.PICUSBobj.ComPacketTypeToSend = COM_WRITE_HEF2 'send as pots
         Else
             MsgBox("Check film is not loaded in the gate", MsgBoxStyle.OkOnly, "Laser level unusually low")
         End If
@@ -459,7 +459,7 @@ Public Class SetRGBpot
             CFLed.PICUSBobj.I2CPotAddr = &H60       'SetRpot
             CFLed.PICUSBobj.I2CPotData = m_Redpot   'max 255
             SyncWithComms()
-            Do Until CFLed.PICUSBobj.ComPacketLastSent <> 8
+            Do Until CFLed.PICUSBobj.ComPacketLastSent <> COM_WRITE_POT
                 Application.DoEvents()
             Loop
         End If
@@ -476,7 +476,7 @@ Public Class SetRGBpot
             CFLed.PICUSBobj.I2CPotAddr = &H0        'SetApot
             CFLed.PICUSBobj.I2CPotData = m_Greenpot 'min 114 max 132
             SyncWithComms()
-            Do Until CFLed.PICUSBobj.ComPacketLastSent <> 8
+            Do Until CFLed.PICUSBobj.ComPacketLastSent <> COM_WRITE_POT
                 Application.DoEvents()
             Loop
         End If
@@ -489,7 +489,7 @@ Public Class SetRGBpot
             CFLed.PICUSBobj.I2CPotAddr = &H10      'SetBpot
             CFLed.PICUSBobj.I2CPotData = m_Bluepot 'min 192 max 255
             SyncWithComms()
-            Do Until CFLed.PICUSBobj.ComPacketLastSent <> 8
+            Do Until CFLed.PICUSBobj.ComPacketLastSent <> COM_WRITE_POT
                 Application.DoEvents()
             Loop
         End If

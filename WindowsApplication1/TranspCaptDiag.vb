@@ -52,7 +52,7 @@ Public Class TranspCaptDiag
             ' The slice level is subtracted and the result split into two bytes, e.g. a peak of
             ' 1000 with slice 200 gives 800, so low byte 32 and high byte 3.
             i -= CFLed.HsSliceLevel.Value
-            CFLed.PICUSBobj.SetDataL = Int(i Mod 256)
+            CFLed.PICUSBobj.SetDataL = i Mod 256
             CFLed.PICUSBobj.SetDataH = i \ 256
             CFLed.PICUSBobj.SetRegL = 156
             CFLed.PICUSBobj.SetRegH = 5
@@ -60,10 +60,10 @@ Public Class TranspCaptDiag
             ' requested.
             While CFLed.PICUSBobj.USBbusy = False : End While
             While CFLed.PICUSBobj.USBbusy = True : End While
-            CFLed.PICUSBobj.ComPacketTypeToSend = 21
+            CFLed.PICUSBobj.ComPacketTypeToSend = COM_WRITE_REG_PAIR
             ' DoEvents keeps the dialog responsive while this loop waits on the packet type last
             ' sent.
-            While CFLed.PICUSBobj.ComPacketLastSent = 21
+            While CFLed.PICUSBobj.ComPacketLastSent = COM_WRITE_REG_PAIR
                 System.Windows.Forms.Application.DoEvents()
             End While
             CFLed.PICUSBobj.DataByte = 32 'Low level on comparator delay counter
@@ -71,7 +71,7 @@ Public Class TranspCaptDiag
             CFLed.PICUSBobj.SetRegH = 5
             While CFLed.PICUSBobj.USBbusy = False : End While
             While CFLed.PICUSBobj.USBbusy = True : End While
-            CFLed.PICUSBobj.ComPacketTypeToSend = 20 'sendpot
+            CFLed.PICUSBobj.ComPacketTypeToSend = COM_WRITE_SINGLE_REG 'sendpot
             CFLed.PICUSBobj.RedPot = CFLed.PICUSBobj.RedPotCal
             CFLed.PICUSBobj.GreenPot = CFLed.PICUSBobj.GreenPotCal
             CFLed.PICUSBobj.BluePot = CFLed.PICUSBobj.BluePotCal
@@ -79,7 +79,7 @@ Public Class TranspCaptDiag
             CFLed.PICUSBobj.DAC6save= i
             While CFLed.PICUSBobj.USBbusy = False : End While
             While CFLed.PICUSBobj.USBbusy = True : End While
-            CFLed.PICUSBobj.ComPacketTypeToSend = 11 'SENDDACS
+            CFLed.PICUSBobj.ComPacketTypeToSend = COM_WRITE_HEF2 'SENDDACS
             MsgBox("Calibration completed", MsgBoxStyle.OkOnly, "Laser calibration")
         Else
             MsgBox("Check film is not loaded in the gate", MsgBoxStyle.OkOnly, "Laser level unusually low")
@@ -137,8 +137,8 @@ Public Class TranspCaptDiag
             CFLed.PICUSBobj.I2CPotData = CFLed.PICUSBobj.BluePlusPotCal
             While CFLed.PICUSBobj.USBbusy = False : End While
             While CFLed.PICUSBobj.USBbusy = True : End While
-            CFLed.PICUSBobj.ComPacketTypeToSend = 8 'sends i2c pot
-            While CFLed.PICUSBobj.ComPacketLastSent = 8
+            CFLed.PICUSBobj.ComPacketTypeToSend = COM_WRITE_POT 'sends i2c pot
+            While CFLed.PICUSBobj.ComPacketLastSent = COM_WRITE_POT
                 System.Windows.Forms.Application.DoEvents()
             End While
 
@@ -149,7 +149,7 @@ Public Class TranspCaptDiag
             CFLed.PICUSBobj.I2CPotData = CFLed.PICUSBobj.RedPotCal + ((255 - CFLed.PICUSBobj.RedPotCal) \ 2) 'halfway between red and white
             While CFLed.PICUSBobj.USBbusy = False : End While
             While CFLed.PICUSBobj.USBbusy = True : End While
-            CFLed.PICUSBobj.ComPacketTypeToSend = 8 'sends i2c pot
+            CFLed.PICUSBobj.ComPacketTypeToSend = COM_WRITE_POT 'sends i2c pot
 
         Else
 
@@ -157,8 +157,8 @@ Public Class TranspCaptDiag
             CFLed.PICUSBobj.I2CPotData = CFLed.PICUSBobj.BluePotCal
             While CFLed.PICUSBobj.USBbusy = False : End While
             While CFLed.PICUSBobj.USBbusy = True : End While
-            CFLed.PICUSBobj.ComPacketTypeToSend = 8 'sends i2c pot
-            While CFLed.PICUSBobj.ComPacketLastSent = 8
+            CFLed.PICUSBobj.ComPacketTypeToSend = COM_WRITE_POT 'sends i2c pot
+            While CFLed.PICUSBobj.ComPacketLastSent = COM_WRITE_POT
                 System.Windows.Forms.Application.DoEvents()
             End While
 
@@ -167,7 +167,7 @@ Public Class TranspCaptDiag
             CFLed.PICUSBobj.I2CPotData = CFLed.PICUSBobj.RedPotCal
             While CFLed.PICUSBobj.USBbusy = False : End While
             While CFLed.PICUSBobj.USBbusy = True : End While
-            CFLed.PICUSBobj.ComPacketTypeToSend = 8 'sends i2c pot
+            CFLed.PICUSBobj.ComPacketTypeToSend = COM_WRITE_POT 'sends i2c pot
 
         End If
     End Sub
@@ -180,8 +180,7 @@ Public Class TranspCaptDiag
 
     Private Sub buCamDefaults_Click(ByVal sender As Object, ByVal e As EventArgs) Handles buCamDefaults.Click
 
-        Dim resgain As MsgBoxResult = MsgBox("Reset camera to required default values?", MsgBoxStyle.YesNo, "Camera Application Reset")
-        If resgain = MsgBoxResult.Yes Then
+        If MsgBox("Reset camera to required default values?", MsgBoxStyle.YesNo, "Camera Application Reset") = MsgBoxResult.Yes Then
             CFLed.Camviewer.SetCameraC2DDefaults()
         End If
 

@@ -62,7 +62,7 @@ Public Class UserOptions
         My.Settings.MLMactive = OsMLM.SwitchOn
     End Sub
 
-    Private Sub OsSprocketEdge_Click(sender As Object, e As EventArgs) Handles OsSprocketEdge.MouseClick
+    Private Sub OsSprocketEdge_MouseClick(sender As Object, e As EventArgs) Handles OsSprocketEdge.MouseClick
         My.Settings.LaserPosEdge = Not (OsSprocketEdge.SwitchOn)
         CFLed.PICUSBobj.LeadingEdgeTrigger = Not (OsSprocketEdge.SwitchOn)
         ' Trailing edge (switch on) forces MLM off, both in settings and on the controller;

@@ -466,7 +466,7 @@ Public Class CMControl
         ' Drawing through CreateGraphics lets the setters and drag handlers repaint without
         ' waiting for a Paint event.
         Dim MyGraphix As Graphics = Me.CreateGraphics
-        Dim rect1 As Rectangle = New Rectangle(25, 25, 200, 200)
+        Dim rect1 As Rectangle = New Rectangle(OffsetX, OffsetY, 200, 200)
         MyGraphix.DrawImage(CMbuffer, rect1)
         MyGraphix.Dispose()
         themap.Dispose()
@@ -482,7 +482,7 @@ Public Class CMControl
     End Sub
 
 
-    Private Sub UserControl1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+    Private Sub CMControl_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
         Cursor = Cursors.Default
         rPnt = False
         gPnt = False
@@ -493,11 +493,11 @@ Public Class CMControl
         PaintCM()
     End Sub
 
-    Private Sub UserControl1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+    Private Sub CMControl_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         Dim p As System.Drawing.Point
 
-        p.X = e.Location.X - 25
-        p.Y = e.Location.Y - 25
+        p.X = e.Location.X - OffsetX
+        p.Y = e.Location.Y - OffsetY
 
         Cursor = Cursors.Default
 
@@ -541,11 +541,11 @@ Public Class CMControl
         End If
     End Sub
 
-    Private Sub UserControl1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
+    Private Sub CMControl_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         Dim p As System.Drawing.Point
 
-        p.X = e.Location.X - 25
-        p.Y = e.Location.Y - 25
+        p.X = e.Location.X - OffsetX
+        p.Y = e.Location.Y - OffsetY
 
         If rPnt Then
             RedMove(p)
@@ -671,14 +671,14 @@ Public Class CMControl
     End Sub
 
 
-    Private Sub UserControl1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub CMControl_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         PaintCM()
     End Sub
 
     ''' <summary>
     ''' PaintCM runs on every repaint, which also raises CMChanged.
     ''' </summary>
-    Private Sub UserControl1_Paint1(sender As System.Object, e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub CMControl_Paint(sender As System.Object, e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         PaintCM()
     End Sub
 

@@ -41,15 +41,15 @@ Public Class FilmReel
 
         Dim startAngle As Single = 0
 
-        Dim noodlePen As New Pen(ReelColourBorder, 2)
-        Dim round As New AdjustableArrowCap(4.0F, 4.0F)
+        Dim arrowPen As New Pen(ReelColourBorder, 2)
+        Dim arrowCap As New AdjustableArrowCap(4.0F, 4.0F)
         If WindA Then
-            noodlePen.CustomEndCap = round
+            arrowPen.CustomEndCap = arrowCap
             If Enabled Then
-                noodlePen.Color = Color.Black
+                arrowPen.Color = Color.Black
                 InserBrush.Color = Color.Black
             Else
-                noodlePen.Color = Color.DimGray
+                arrowPen.Color = Color.DimGray
                 InserBrush.Color = Color.DimGray
             End If
             If SupplyReel Then
@@ -59,12 +59,12 @@ Public Class FilmReel
             End If
 
         Else
-            noodlePen.CustomStartCap = round
+            arrowPen.CustomStartCap = arrowCap
             If Enabled Then
-                noodlePen.Color = Color.Red
+                arrowPen.Color = Color.Red
                 InserBrush.Color = Color.Red
             Else
-                noodlePen.Color = Color.DarkRed
+                arrowPen.Color = Color.DarkRed
                 InserBrush.Color = Color.DarkRed
             End If
             If SupplyReel Then
@@ -74,23 +74,23 @@ Public Class FilmReel
             End If
         End If
 
-        g.DrawArc(noodlePen, ellipseBounds, startAngle, 160)
+        g.DrawArc(arrowPen, ellipseBounds, startAngle, 160)
 
-        Dim wineFont As Font = New Font("Microsoft Sans Serif", 8.25F, FontStyle.Bold, GraphicsUnit.Point)
-        Dim wineBrush As StringFormat = New StringFormat()
-        wineBrush.Alignment = StringAlignment.Center
-        wineBrush.LineAlignment = StringAlignment.Center
+        Dim labelFont As Font = New Font("Microsoft Sans Serif", 8.25F, FontStyle.Bold, GraphicsUnit.Point)
+        Dim labelFormat As StringFormat = New StringFormat()
+        labelFormat.Alignment = StringAlignment.Center
+        labelFormat.LineAlignment = StringAlignment.Center
 
         If WindA Then
-            g.DrawString("A", wineFont, InserBrush, InserBounds, wineBrush)
+            g.DrawString("A", labelFont, InserBrush, InserBounds, labelFormat)
         Else
-            g.DrawString("B", wineFont, InserBrush, InserBounds, wineBrush)
+            g.DrawString("B", labelFont, InserBrush, InserBounds, labelFormat)
         End If
 
-        wineFont.Dispose()
-        wineBrush.Dispose()
-        noodlePen.Dispose()
-        round.Dispose()
+        labelFont.Dispose()
+        labelFormat.Dispose()
+        arrowPen.Dispose()
+        arrowCap.Dispose()
 
         ReelColourBorderPen.Dispose()
         ReelDrawBrush.Dispose()

@@ -186,10 +186,10 @@ Public Class TensionControl
         path2.Dispose()
 
         'draw the pointer position
-        Dim lPixelsPerInionTee As Single = mWidth / mValueMax
+        Dim lPixelsPerUnit As Single = mWidth / mValueMax
         ' With width 200, Maximum 20 and Value 10 this gives 10 pixels per unit and a pointer at x
         ' = 99.
-        Dim jx As Integer = lPixelsPerInionTee * mValue
+        Dim jx As Integer = lPixelsPerUnit * mValue
         ' Raised to 1 so a zero position draws at x = 0 rather than one pixel off the left edge.
         If jx = 0 Then jx = 1
         Dim P1 As PointF = New PointF(jx - 1, 2)

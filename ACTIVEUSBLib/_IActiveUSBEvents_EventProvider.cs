@@ -34,7 +34,7 @@ namespace ACTIVEUSBLib
 		{
 			IConnectionPoint pCP = null;
 			// Interface ID of the outgoing event interface, passed to FindConnectionPoint.
-			Guid gdd = new Guid(new byte[] {
+			Guid iid = new Guid(new byte[] {
 				0x93,
 				0xF7,
 				0x55,
@@ -52,8 +52,8 @@ namespace ACTIVEUSBLib
 				0xDC,
 				0xA2
 			});
-			m_ConnectionPointContainer.FindConnectionPoint(ref gdd, out pCP);
-			m_ConnectionPoint = (IConnectionPoint)pCP;
+			m_ConnectionPointContainer.FindConnectionPoint(ref iid, out pCP);
+			m_ConnectionPoint = pCP;
 			// A fresh list starts empty, because no sink is advised on a newly found connection
 			// point.
 			m_aEventSinkHelpers = new ArrayList();
@@ -72,16 +72,16 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
 				// The cookie is the only handle Unadvise accepts, so it must be kept with the
 				// helper.
-				_IAU.m_dwCookie = idd;
-				_IAU.m_FrameAcquiredDelegate = handler;
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_FrameAcquiredDelegate = handler;
 				// The helper is listed only after Advise returned, so a remove call never sees a
 				// sink without a cookie.
-				m_aEventSinkHelpers.Add(_IAU);
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -137,12 +137,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_TimeoutDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_TimeoutDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -187,12 +187,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_FrameDroppedDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_FrameDroppedDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -237,12 +237,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_MouseDownDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_MouseDownDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -287,12 +287,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_MouseUpDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_MouseUpDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -337,12 +337,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_MouseMoveDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_MouseMoveDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -387,12 +387,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_ScrollDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_ScrollDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -437,12 +437,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_FormatChangedDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_FormatChangedDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -487,12 +487,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_MouseDblClickDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_MouseDblClickDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -537,12 +537,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_FrameAcquiredXDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_FrameAcquiredXDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -587,12 +587,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_CameraPluggedDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_CameraPluggedDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -637,12 +637,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_CameraUnpluggedDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_CameraUnpluggedDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -687,12 +687,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_EventMessageDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_EventMessageDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -737,12 +737,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_EventDataMessageDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_EventDataMessageDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -787,12 +787,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_FrameLoadedDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_FrameLoadedDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -837,12 +837,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_FrameRecordedDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_FrameRecordedDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -887,12 +887,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_CaptureCompletedDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_CaptureCompletedDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -937,12 +937,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_PlayCompletedDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_PlayCompletedDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -987,12 +987,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_RawFrameAcquiredDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_RawFrameAcquiredDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -1037,12 +1037,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_FrameReadyDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_FrameReadyDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -1087,12 +1087,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_MouseUpRightDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_MouseUpRightDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>
@@ -1137,12 +1137,12 @@ namespace ACTIVEUSBLib
 				{
 					Init();
 				}
-				_IActiveUSBEvents_SinkHelper _IAU = new _IActiveUSBEvents_SinkHelper();
-				int idd = 0;
-				m_ConnectionPoint.Advise(_IAU, out idd);
-				_IAU.m_dwCookie = idd;
-				_IAU.m_MouseDownRightDelegate = handler;
-				m_aEventSinkHelpers.Add(_IAU);
+				_IActiveUSBEvents_SinkHelper sinkHelper = new _IActiveUSBEvents_SinkHelper();
+				int cookie = 0;
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_MouseDownRightDelegate = handler;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 		}
 		/// <summary>

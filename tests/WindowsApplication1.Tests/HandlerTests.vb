@@ -30,7 +30,7 @@ Public Class HandlerTests
     <Fact>
     Public Sub AGammaWheelTurnChangesTheLUTTheCameraGets()
         p.Wheel(m.RcGammaRed, 120)
-        Assert.Equal(4095 * (2048 / 4095) ^ (1 / 1.05), NewLUT(2048), 0)
+        Assert.Equal(LUTmax * (2048 / LUTmax) ^ (1 / 1.05), NewLUT(2048), 0)
         p.Click(m.RcGammaRed)
         Assert.Equal(100, CurRGamma)
     End Sub

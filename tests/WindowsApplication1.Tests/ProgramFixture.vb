@@ -128,7 +128,7 @@ Public Class ProgramFixture
     Public Sub Close()
         OnUI(Sub() Main.Close())
         ui.Join(30000)
-        Main.PICUSBobj.ComPacketTypeToSend = 0
+        Main.PICUSBobj.ComPacketTypeToSend = COM_NULL
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
